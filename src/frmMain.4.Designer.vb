@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents AbbTobList As System.Windows.Forms.ListBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents AbrvResult As System.Windows.Forms.RichTextBox
+    Friend WithEvents TermScroll As System.Windows.Forms.VScrollBar
+    Friend WithEvents MenuShowHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuUserGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuSetOption As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents 終了XToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Internet3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Internet4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cMenu3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cMenu4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cMenu5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Internet5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents BackButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ForwardButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RetKey2 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripSplitButton2 As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tab3Internet1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab3Internet2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab3Internet3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab3Internet4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab3Internet5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tab3Internet6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents line1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents line2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tab3Internet7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents line10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents line20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Internet6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Internet7 As System.Windows.Forms.ToolStripMenuItem
+End Class
