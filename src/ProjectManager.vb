@@ -528,7 +528,7 @@ Err_Handler:
 
         If TermViewMainModule.clsTobController.nTOB = 0 Then Exit Function
 
-        If TermViewMainModule.clsTobController.tobSatus(r) = 1 Then
+        If TermViewMainModule.clsTobController.tobStatus(r) = 1 Then
             fn = TermViewMainModule.clsTobController.TobPath(r) & "\" & TermViewMainModule.clsTobController.tobFile(r)
         Else
             fn = TermViewMainModule.clsTobController.TobPath(r) & "\" & TermViewMainModule.clsTobController.tobFile(r)
@@ -586,7 +586,7 @@ Err_Handler:
         If TermViewMainModule.clsTobController.tobOpen(r) Then
             TermViewMainModule.clsTobController.gActivateTOB(r, False)
         Else
-            If TermViewMainModule.clsTobController.tobSatus(r) <> 0 Then
+            If TermViewMainModule.clsTobController.tobStatus(r) <> 0 Then
                 MsgBox("このTOBをONにすることはできません。")
                 ctrlProjectMember.Focus()
                 Exit Sub
@@ -622,7 +622,7 @@ Err_Handler:
         Dim buf As String = ""
 
         If TermViewMainModule.clsTobController.nTOB = 0 Then Exit Sub
-        If TermViewMainModule.clsTobController.tobSatus(r) <> 0 Then
+        If TermViewMainModule.clsTobController.tobStatus(r) <> 0 Then
             MsgBox("不正なTOBです。")
             Exit Sub
         End If
@@ -902,10 +902,10 @@ Err_Handler:
                 FlectionSource = ""
             End If
             ' A member with a non-zero status shows its error message in place of date and title.
-            If TermViewMainModule.clsTobController.tobSatus(r) = 0 Then
+            If TermViewMainModule.clsTobController.tobStatus(r) = 0 Then
                 Title = "【" & TermViewMainModule.clsTobController.tobDate(r) & "作成】 " & TermViewMainModule.clsTobController.tobTitle(r)
             Else
-                Title = xTerminology.xtCommonSubroutine.cTobErrorMessage(TermViewMainModule.clsTobController.tobSatus(r))
+                Title = xTerminology.xtCommonSubroutine.cTobErrorMessage(TermViewMainModule.clsTobController.tobStatus(r))
             End If
             RowBuffer = DT.NewRow()
             RowBuffer("Status") = status

@@ -987,7 +987,7 @@ Public Class TobController
     End Function
 
     ''' <summary>
-    ''' Same steps as gSetListRange, but over warehouse 1. gTopEntry takes the capital number
+    ''' Same steps as gSetListRange, but over warehouse 1. twhListStart takes the capital number
     ''' directly, without doubling it.
     ''' </summary>
     Public Function gSetRetrievedListRange(ByVal ins As String, ByRef newpos As Integer) As Integer
@@ -1049,7 +1049,7 @@ Public Class TobController
                 '-------------------------------------------------
                 '----必ず見出しは存在するので、１つは一致するはず
                 For n = 0 To 27
-                    OffsetTop = TWCT_Form(1).WarehouseKeeper.gTopEntry(n)
+                    OffsetTop = TWCT_Form(1).WarehouseKeeper.twhListStart(n)
                     If OffsetTop <> -1 Then
                         Exit For
                     End If
@@ -1067,11 +1067,11 @@ Public Class TobController
                 End If
             Else
                 '----Range 範囲の取得
-                OffsetTop = TWCT_Form(1).WarehouseKeeper.gTopEntry(list)
+                OffsetTop = TWCT_Form(1).WarehouseKeeper.twhListStart(list)
                 If OffsetTop = -1 Then
                     EntrNum = 0
                 Else
-                    EntrNum = TWCT_Form(1).WarehouseKeeper.gCapitalCount(list)
+                    EntrNum = TWCT_Form(1).WarehouseKeeper.twhCapital(list)
                 End If
                 OffsetBottom = OffsetTop + EntrNum
 

@@ -194,12 +194,12 @@ Public Class TermListManager
             ReDim Preserve TOB_Title(nArray)
             ReDim Preserve TOB_NoList(nArray)
 
-            TOB_NameList(nArray) = clsTobController.get_tobFile(i)
-            TOB_Title(nArray) = clsTobController.get_tobTitle(i)
+            TOB_NameList(nArray) = clsTobController.tobFile(i)
+            TOB_Title(nArray) = clsTobController.tobTitle(i)
 
-            If clsTobController.get_TOBlist(i) Then
+            If clsTobController.TOBlist(i) Then
                 TOB_NoList(nArray) = i
-                AllEntries += clsTobController.get_tobNoEntry(i)
+                AllEntries += clsTobController.tobNoEntry(i)
             Else
                 TOB_NoList(nArray) = -1
             End If
@@ -264,7 +264,7 @@ Public Class TermListManager
         CurrentList = TOB_NoList(idx)
         ListInitialTOB = idx
 
-        MyForm.SelCount.Text = clsTobController.get_tobNoEntry(CurrentList) & "件"
+        MyForm.SelCount.Text = clsTobController.tobNoEntry(CurrentList) & "件"
         MyForm.SelCount.ForeColor = Color.Black
 
         MyForm.RetrvButton.Enabled = True
@@ -273,7 +273,7 @@ Public Class TermListManager
         MyForm.TobResetButton.Visible = False
 
         ' Must be set before gListAllEntry, since sEditPage clamps pages against nEntries.
-        nEntries = clsTobController.get_tobNoEntry(CurrentList)
+        nEntries = clsTobController.tobNoEntry(CurrentList)
         gListAllEntry("")
 
         uiInputText.Text = ""
@@ -964,12 +964,12 @@ Public Class AbbrevManager
             ReDim Preserve TOB_Title(nArray)
             ReDim Preserve TOB_NoList(nArray)
 
-            TOB_NameList(nArray) = clsTobController.get_tobFile(i)
-            TOB_Title(nArray) = clsTobController.get_tobTitle(i)
+            TOB_NameList(nArray) = clsTobController.tobFile(i)
+            TOB_Title(nArray) = clsTobController.tobTitle(i)
 
-            If clsTobController.get_TOBlist(i) Then
+            If clsTobController.TOBlist(i) Then
                 TOB_NoList(nArray) = i
-                AllEntries += clsTobController.get_tobNoEntry(i)
+                AllEntries += clsTobController.tobNoEntry(i)
             Else
                 TOB_NoList(nArray) = -1
             End If
@@ -1039,7 +1039,7 @@ Public Class AbbrevManager
         ' the new TOB.
         uiCapitalA.PerformClick()
 
-        MyForm.AbbSelCount.Text = clsTobController.get_tobNoEntry(CurrentList) & "件"
+        MyForm.AbbSelCount.Text = clsTobController.tobNoEntry(CurrentList) & "件"
         MyForm.AbbSelCount.ForeColor = Color.Black
 
 

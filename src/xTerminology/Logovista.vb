@@ -1,0 +1,4 @@
+Namespace Global.xTerminology
+    Public Class Logovista
+    End Class
+End Namespace

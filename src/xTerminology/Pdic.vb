@@ -1,0 +1,4 @@
+Namespace Global.xTerminology
+    Public Class Pdic
+    End Class
+End Namespace

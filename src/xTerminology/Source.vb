@@ -1,0 +1,4 @@
+Namespace Global.xTerminology
+    Public Class Source
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.xTerminology
+    Public Class TobFileManager
+    End Class
+End Namespace

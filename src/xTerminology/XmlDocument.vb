@@ -1,0 +1,4 @@
+Namespace Global.xTerminology
+    Partial Public Class XmlDocument
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.xTerminology
+    Public Module xtCommonSubroutine
+    End Module
+End Namespace
