@@ -789,6 +789,8 @@ Public Class TobController
         ItemList.Clear()
 
         For n = 0 To tob.Length - 1
+            ' -1 marks a glossary that may not be listed.
+            If tob(n) < 0 Then Continue For
             RangeA = TCT_TOB(tob(n)).gGetRangeAlphabet(capital)
             top = RangeA.Top
             bot = RangeA.Bottom
@@ -798,7 +800,8 @@ Public Class TobController
                 ' The capital's range stops at the first index that returns no entry.
                 If EntryA Is Nothing Then Exit For
                 If Not (EntryA.Abbreviation = "") Then
-                    If StrComp(Left(EntryA.Abbreviation, 1), capital, CompareMethod.Text) = 0 Then
+                    ' Chr(0) stands for an abbreviation starting with a symbol or digit.
+                    If StrComp(Left(EntryA.Abbreviation, 1), capital, CompareMethod.Text) = 0 OrElse (capital = Chr(0) AndAlso Not UCase(EntryA.Abbreviation) Like "[A-Z]*") Then
                         entrykey = EntryA.Abbreviation & " " & EntryA.Eword
                         idvs1 = New xTerminology.AbbreviationListEntry(entrykey, tob(n), 0, EntryA)
                         ItemList.Add(idvs1)

@@ -44,11 +44,11 @@ Partial Public Class frmMain
             ' line back. Each wheel event moves exactly one line, whatever the size of Delta.
             If e.Delta > 0 Then
                 ' At Minimum, further upward turns are ignored. For example, Value 5 gives
-                ' gScrollList(1, 4, 5) and then Value 4.
+                ' gScrollList(0, 4, 5) and then Value 4.
                 If (i - 1) >= TermScroll.Minimum Then
                     ' gScrollList receives the new position and the old one before Value changes,
                     ' so it can see where the list is coming from.
-                    clsTermListManager.gScrollList(1, i - 1, i)
+                    clsTermListManager.gScrollList(0, i - 1, i)
                     TermScroll.Value -= 1
                 End If
             Else

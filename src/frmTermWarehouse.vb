@@ -93,7 +93,7 @@ RTSError:
         LmaxNt_Imports = WarehouseKeeper.Max * 8 / 10
         If WarehouseKeeper.twhStatus = 1 Then
             TwhActive.Checked = True
-            ' A Max of 0 never counts as full.
+            ' A Max of 0 or -1 (no limit) never counts as full, nor as nearly full.
             If WarehouseKeeper.Max > 0 AndAlso WarehouseKeeper.nEntry >= WarehouseKeeper.Max Then
                 LmsgtxtA_Imports = "警告!! 倉庫が満杯になりました。必要であれば訳語集ファイルに書き出した後、倉庫を空にしてください。"
                 ' TwhFull lets the full-store message box show only once. It is reset only after a
@@ -103,7 +103,7 @@ RTSError:
                 End If
                 TwhFull = True
                 LlightC_Imports = System.Drawing.Color.DarkRed
-            ElseIf WarehouseKeeper.nEntry >= LmaxNt_Imports Then 
+            ElseIf WarehouseKeeper.Max > 0 AndAlso WarehouseKeeper.nEntry >= LmaxNt_Imports Then 
                 LlightC_Imports = System.Drawing.Color.Yellow
                 LmsgtxtA_Imports = "警告!! 倉庫がもうすぐ満杯になります。"
             Else 
