@@ -431,7 +431,7 @@ Err_Handler:
             id = TermViewMainModule.clsTobController.nTOB + 1
 
 
-            fpath = xTerminology.xtCommonSubroutine.cExtractPath(path(i))
+            fpath = xTerminology.xtCommonSubroutine.cExtractPath(IO.Path.GetFullPath(path(i)))
             fname = xTerminology.xtCommonSubroutine.cExtractFileName(path(i))
 
             TermViewMainModule.clsTobController.gOpenTOB(fname, fpath, "ON", "ON", "", id - 1)

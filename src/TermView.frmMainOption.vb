@@ -28,10 +28,12 @@ Public Class frmMainOption
     '----------------------------------------------------------------------------------------------------
 	Private Sub ResetOptionButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ResetOptionButton.Click
 
-		' Reset acts on clsTermViewOption itself, and the redisplay below then shows whatever
-		' values it left there.
+		' Only the controls show the defaults; OK stores them, キャンセル keeps the options.
+		Dim kept As xTerminology.TermViewOption = clsTermViewOption
+		clsTermViewOption = New xTerminology.TermViewOption
 		clsTermViewOption.gReset()
 		sShowOPtion()
+		clsTermViewOption = kept
 		
 	End Sub
     '----------------------------------------------------------------------------------------------------

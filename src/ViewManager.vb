@@ -256,7 +256,7 @@ L0:
         '
         If (param <> "") Then
             ' 起動時パラメータ指定あり
-            argv = (New CsvFormatter).gUnpack(param, " ", "")
+            argv = (New CsvFormatter).gUnpack(param, " ", """")
             ' Only the first argument decides the mode; the result of cFileExpander is compared
             ' with "prj" and "tob", ignoring case.
             If StrComp(cFileExpander(argv(0)), "prj", vbTextCompare) = 0 Then
@@ -490,7 +490,7 @@ L0:
                 Exit Sub
             Else
                 ' new process
-                If clsTobController.CurrentProjectFile.Equals("") Then
+                If clsTobController.CurrentProjectFile = "" Then
                     ' Project has not loaded
                     MsgBox("一括訳語検索を実行するためのプロジェクトが指定されていません。")
                     Exit Sub

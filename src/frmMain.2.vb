@@ -255,11 +255,8 @@ Partial Public Class frmMain
 
     Private Sub 終了XToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了XToolStripMenuItem.Click
         Try
-            ' Unless gCloseApp asks to stay open, the application ends at once.
-            If clsViewManager.gCloseApp() Then
-                Exit Sub
-            End If
-            End
+            ' Closing the window asks gCloseApp's questions and saves the settings in FormClosing.
+            Me.Close()
         Catch ex As Exception
             MsgBox("「TermViewの終了」で予期しないエラーが発生しました。" & vbCr & _
                    "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
