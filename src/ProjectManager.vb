@@ -168,7 +168,7 @@ Friend Class ProjectManager
             Exit Sub
         End If
         fileno = FreeFile()
-        curPath = TermViewMainModule.clsTobController.CurrentProjectPath & "\" & TermViewMainModule.clsTobController.CurrentProjectFile
+        curPath = IO.Path.Combine(TermViewMainModule.clsTobController.CurrentProjectPath, TermViewMainModule.clsTobController.CurrentProjectFile)
         If Dir(curPath) = "" Then
             MsgBox("プロジェクトファイルがありません。")
             Exit Sub
@@ -314,8 +314,8 @@ Err_Handler:
         End If
         sDispItem()
         Changed = False
-        ' Only the file name is stored here; CurrentProjectPath is not updated in this method.
         TermViewMainModule.clsTobController.CurrentProjectFile = xTerminology.xtCommonSubroutine.cExtractFileName(path)
+        TermViewMainModule.clsTobController.CurrentProjectPath = xTerminology.xtCommonSubroutine.cExtractPath(path)
         Return Nothing
 
 Err_Handler:

@@ -550,8 +550,8 @@ Public Class TobController
 
     ''' <summary>
     ''' Loads a glossary into slot r and returns the gOpenOld result. The path argument is ByRef, so
-    ''' the caller gets back the full file path. Empty st, tr or fl strings mean True for open,
-    ''' transparent and flection source respectively.
+    ''' the caller gets back the full file path. st (open) and tr (transparent) are True unless
+    ''' "OFF" (callers pass "ON" or ""), and fl (flection source) is True when empty.
     ''' </summary>
     Public Function gOpenTOB(ByVal fname As String, ByRef path As String, ByVal st As String, ByVal tr As String, ByVal fl As String, ByVal r As Integer) As Integer
         Dim m As Integer
@@ -578,13 +578,13 @@ Public Class TobController
 
         End If
 
-        If st = "" Then
+        If st <> "OFF" Then
             TCT_TOB(r).tobOpen = True
         Else
             TCT_TOB(r).tobOpen = False
         End If
 
-        If tr = "" Then
+        If tr <> "OFF" Then
             TCT_TOB(r).Transparent = True
         Else
             TCT_TOB(r).Transparent = False

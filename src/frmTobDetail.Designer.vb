@@ -320,7 +320,7 @@ Partial Class frmTobDetail
         Me.TobType.ForeColor = System.Drawing.Color.Black
         Me.TobType.Location = New System.Drawing.Point(32, 87)
         Me.TobType.Name = "TobType"
-        Me.TobType.Size = New System.Drawing.Size(384, 13)
+        Me.TobType.Size = New System.Drawing.Size(384, 19)
         Me.TobType.TabIndex = 80
         Me.TobType.Text = "Label3"
         '
@@ -332,7 +332,7 @@ Partial Class frmTobDetail
         Me.GlossaryHeader.Location = New System.Drawing.Point(32, 49)
         Me.GlossaryHeader.Name = "GlossaryHeader"
         Me.GlossaryHeader.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.GlossaryHeader.Size = New System.Drawing.Size(384, 13)
+        Me.GlossaryHeader.Size = New System.Drawing.Size(384, 19)
         Me.GlossaryHeader.TabIndex = 78
         Me.GlossaryHeader.Text = "Label21"
         '
@@ -344,7 +344,7 @@ Partial Class frmTobDetail
         Me.TermType.Location = New System.Drawing.Point(32, 106)
         Me.TermType.Name = "TermType"
         Me.TermType.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.TermType.Size = New System.Drawing.Size(384, 13)
+        Me.TermType.Size = New System.Drawing.Size(384, 19)
         Me.TermType.TabIndex = 79
         Me.TermType.Text = "Label21"
         '
@@ -356,7 +356,7 @@ Partial Class frmTobDetail
         Me.FileSize.Location = New System.Drawing.Point(33, 144)
         Me.FileSize.Name = "FileSize"
         Me.FileSize.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.FileSize.Size = New System.Drawing.Size(384, 13)
+        Me.FileSize.Size = New System.Drawing.Size(384, 19)
         Me.FileSize.TabIndex = 74
         Me.FileSize.Text = "Label21"
         Me.FileSize.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -369,7 +369,7 @@ Partial Class frmTobDetail
         Me.CreationDate.Location = New System.Drawing.Point(32, 68)
         Me.CreationDate.Name = "CreationDate"
         Me.CreationDate.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.CreationDate.Size = New System.Drawing.Size(384, 13)
+        Me.CreationDate.Size = New System.Drawing.Size(384, 19)
         Me.CreationDate.TabIndex = 75
         Me.CreationDate.Text = "Label19"
         '
@@ -398,7 +398,7 @@ Partial Class frmTobDetail
         Me.NoOfEntries.Location = New System.Drawing.Point(32, 30)
         Me.NoOfEntries.Name = "NoOfEntries"
         Me.NoOfEntries.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.NoOfEntries.Size = New System.Drawing.Size(384, 13)
+        Me.NoOfEntries.Size = New System.Drawing.Size(384, 19)
         Me.NoOfEntries.TabIndex = 16
         Me.NoOfEntries.Text = "Label14"
         Me.NoOfEntries.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -423,7 +423,7 @@ Partial Class frmTobDetail
         Me.Extract.Location = New System.Drawing.Point(56, 63)
         Me.Extract.Name = "Extract"
         Me.Extract.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Extract.Size = New System.Drawing.Size(440, 13)
+        Me.Extract.Size = New System.Drawing.Size(440, 19)
         Me.Extract.TabIndex = 90
         Me.Extract.Text = "Label19"
         '
@@ -435,7 +435,7 @@ Partial Class frmTobDetail
         Me.TobList.Location = New System.Drawing.Point(56, 144)
         Me.TobList.Name = "TobList"
         Me.TobList.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.TobList.Size = New System.Drawing.Size(432, 13)
+        Me.TobList.Size = New System.Drawing.Size(432, 19)
         Me.TobList.TabIndex = 91
         Me.TobList.Text = "Label21"
         '
@@ -447,7 +447,7 @@ Partial Class frmTobDetail
         Me.Label16.Location = New System.Drawing.Point(30, 120)
         Me.Label16.Name = "Label16"
         Me.Label16.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Label16.Size = New System.Drawing.Size(146, 13)
+        Me.Label16.Size = New System.Drawing.Size(146, 19)
         Me.Label16.TabIndex = 88
         Me.Label16.Text = "【TOB訳語一覧表の表示】"
         '
@@ -459,7 +459,7 @@ Partial Class frmTobDetail
         Me.Label15.Location = New System.Drawing.Point(30, 40)
         Me.Label15.Name = "Label15"
         Me.Label15.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Label15.Size = New System.Drawing.Size(154, 13)
+        Me.Label15.Size = New System.Drawing.Size(154, 19)
         Me.Label15.TabIndex = 86
         Me.Label15.Text = "【訳語エントリの抽出】"
         '
