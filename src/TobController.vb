@@ -1379,8 +1379,8 @@ Public Class TobController
 
     ''' <summary>
     ''' Merges the per-glossary sample streams: it returns a clone of the head with the smallest
-    ''' Eword and refills that glossary's head. On equal Ewords the lower slot wins. It returns
-    ''' Nothing when every head is empty.
+    ''' Eword, ignoring case as the glossaries sort them, and refills that glossary's head. On
+    ''' equal Ewords the lower slot wins. It returns Nothing when every head is empty.
     ''' </summary>
     Public Function gGetNextSample() As xTerminology.TerminologyItem_A
         Dim m As Integer
@@ -1393,7 +1393,7 @@ Public Class TobController
                         ent = RoundRobinTable(m).Clone
                         idx = m
                     Else
-                        If RoundRobinTable(m).Eword < ent.Eword Then
+                        If String.Compare(RoundRobinTable(m).Eword, ent.Eword, StringComparison.OrdinalIgnoreCase) < 0 Then
                             ent = RoundRobinTable(m).Clone
                             idx = m
                         End If

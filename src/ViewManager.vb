@@ -734,7 +734,8 @@ L0:
             ElseIf (i = 0) Then
                 title = title & "  >>> 該当する用例はありません。"
             End If
-            ViewSampleControl.Text = title & buf
+            ' The lines are broken with vbCr; Mono's RichTextBox breaks lines at vbLf only.
+            ViewSampleControl.Text = (title & buf).Replace(vbCr, vbLf)
             ' reactivate font
             '
             Call sActivateFont(False, False, True)
@@ -1493,15 +1494,15 @@ L0:
         If Not ListTable Is Nothing Then
 
             ' LineTopPosition is the character offset of an entry's first line in the whole list
-            ' text. Each line adds its length plus one for vbCr, which matches the single
-            ' character RichTextBox keeps per line break. Lines "ab" and "cde" put the next entry
-            ' at 7.
+            ' text. Each line adds its length plus one for vbLf, which matches the single
+            ' character RichTextBox keeps per line break (Mono's breaks lines at vbLf only, not at a
+            ' lone vbCr). Lines "ab" and "cde" put the next entry at 7.
             For i = 0 To ListTable.Length - 1
                 ' Setting lines
                 ListTable(i).LineTopPosition = line.Length
                 For j = 0 To ListTable(i).Lines.Length - 1
                     ' line text accumulating
-                    line = line & ListTable(i).Lines(j) & vbCr
+                    line = line & ListTable(i).Lines(j) & vbLf
                     nLines = nLines + 1
                 Next
             Next
@@ -1510,7 +1511,7 @@ L0:
             For i = 0 To nDummyLines - 1
                 ' nDummyLines blank lines pad the end of the list; nDispLines counts them and
                 ' gGetHeadPosition subtracts them again.
-                line = line & " " & vbCr
+                line = line & " " & vbLf
                 nLines = nLines + 1
             Next
             nDispLines = nLines
