@@ -565,7 +565,7 @@ Public Class TermListManager
             EditedElem &= cstEOL
             ' Padding below the end marker gives ScrollToCaret room to bring the last entries
             ' up from the bottom edge of the window.
-            EditedElem &= New String(vbCr, cstDummyLines)
+            EditedElem &= New String(vbLf, cstDummyLines)
 
         End If
 
@@ -1097,7 +1097,7 @@ Public Class AbbrevManager
             ' is a character count here: the first 6 characters, including the leading
             ' carriage return, are colored red.
             If capital = "" Then
-                sbuf = vbCr & "記号・数字で始まる略語　総数：　" & AbbrList.Count
+                sbuf = vbLf & "記号・数字で始まる略語　総数：　" & AbbrList.Count
                 FontSize = 6
 
                 .Text = sbuf

@@ -106,13 +106,13 @@ Public Class CommonTests
         Assert.Contains("http://x.org/b", line)
         Assert.Equal("", xTerminology.cEditLineSingle(Nothing, opt))
 
-        Assert.StartsWith("BK" & vbCr & "    1. bank  [n]  ①銀行 ②土手" & vbCr, xTerminology.cEditAbbrevEntry(1, 2, ent))
+        Assert.StartsWith("BK" & vbLf & "    1. bank  [n]  ①銀行 ②土手" & vbLf, xTerminology.cEditAbbrevEntry(1, 2, ent))
         Assert.StartsWith("    2. bank", xTerminology.cEditAbbrevEntry(2, 0, ent))
-        Assert.Equal("BK  bank  [n]  ①銀行 ②土手" & vbCr, xTerminology.cEditAbbrevEntry(1, 1, ent))
+        Assert.Equal("BK  bank  [n]  ①銀行 ②土手" & vbLf, xTerminology.cEditAbbrevEntry(1, 1, ent))
 
         Dim sample As xTerminology.TerminologyItem_A = CType(ent.Clone, xTerminology.TerminologyItem_A)
         sample.Jword = xTerminology.cChangeConcatenation(sample.Jword, 6)
-        Assert.Equal("bank  ①銀行" & vbCr & "      ②土手" & vbCr, xTerminology.cEditSampleEntry(sample))
+        Assert.Equal("bank  ①銀行" & vbCr & "      ②土手" & vbLf, xTerminology.cEditSampleEntry(sample))
 
         ' The warehouse shows the chosen entry whole.
         Using f As TermView.frmTermWarehouse = Warehouse()

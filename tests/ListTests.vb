@@ -45,7 +45,7 @@ Public Class ListTests
 
     ''' <summary>The entry the list window's caret (its top line) is on.</summary>
     Private Shared Function AtCaret(ByVal form As frmMain) As String
-        Return form.TermListWindow.Text.Substring(form.TermListWindow.SelectionStart).Split(ChrW(13))(0)
+        Return form.TermListWindow.Text.Substring(form.TermListWindow.SelectionStart).Split(ChrW(10))(0)
     End Function
 
     Public Shared Sub ItemSearch(ByVal form As frmMain)
@@ -56,8 +56,8 @@ Public Class ListTests
         form.TOBlist.SelectedIndex = 1
         Assert.Equal("この訳語集TOBファイルのTOB全体リストの表示は許可されていません。", form.TermListWindow.Text)
         form.TOBlist.SelectedIndex = 0
-        Assert.StartsWith("3 dimensional (3D)  [n]  三次元" & vbCr & "central processing unit (CPU)", form.TermListWindow.Text)
-        Assert.Contains(vbCr & "valve  [n]  バルブ" & vbCr & "** End of List **", form.TermListWindow.Text)
+        Assert.StartsWith("3 dimensional (3D)  [n]  三次元" & vbLf & "central processing unit (CPU)", form.TermListWindow.Text)
+        Assert.Contains(vbLf & "valve  [n]  バルブ" & vbLf & "** End of List **", form.TermListWindow.Text)
 
         ' Typed initials list from the first match; the bar then loads the entries above it.
         form.InputCaption.Text = "r"
@@ -82,7 +82,7 @@ Public Class ListTests
             Assert.True("検索数：　" & q(3) = form.StatusLabel.Text.Trim(), String.Join(" ", q) & " gave " & form.StatusLabel.Text)
         Next
         ' A bad pattern finds nothing and shows no error.
-        Assert.Equal("** End of List **", form.TermListWindow.Text.TrimEnd(ChrW(13)))
+        Assert.Equal("** End of List **", form.TermListWindow.Text.TrimEnd(ChrW(10)))
         Assert.Empty(Dialogs.Messages)
 
         form.RetrieveItem.Text = "原語" : form.RetrieveMethod.Text = "部分一致" : form.KeyEntry.Text = "a"
@@ -91,7 +91,7 @@ Public Class ListTests
         form.KeyEntry.Text = "v"
         form.SelectButton.PerformClick()
         Assert.Equal("検索数：　1", form.StatusLabel.Text)
-        Assert.StartsWith("valve  [n]  バルブ" & vbCr & "** End of List **", form.TermListWindow.Text)
+        Assert.StartsWith("valve  [n]  バルブ" & vbLf & "** End of List **", form.TermListWindow.Text)
         form.TobResetButton.PerformClick()
         Assert.StartsWith("3 dimensional (3D)", form.TermListWindow.Text)
         Assert.False(form.SelectButton.Visible OrElse form.TobResetButton.Visible)
@@ -125,7 +125,7 @@ Public Class ListTests
         Assert.Equal("C で始まる略語　総数：　1", form.AbrvResult.Text)
         Assert.StartsWith("CPU  central processing unit  [n]  中央処理装置", form.AbbListWindow.Text)
         form.Button28.PerformClick()
-        Assert.Equal(vbCr & "記号・数字で始まる略語　総数：　1", form.AbrvResult.Text)
+        Assert.Equal(vbLf & "記号・数字で始まる略語　総数：　1", form.AbrvResult.Text)
         Assert.StartsWith("3D  3 dimensional  [n]  三次元", form.AbbListWindow.Text)
         form.AbbTobList.SelectedIndex = 1
         Assert.Equal("検索不可", form.AbbSelCount.Text)
@@ -158,7 +158,7 @@ Public Class ListTests
         Assert.Equal("3", w.nEntries.Text)
 
         w.GlossaryWindow.SelectedIndex = 1
-        Assert.Equal("run  [動詞]" & vbCr & "      ①走る" & vbCr & "      ②実行する" & vbCr & "【語尾変化】 ran runs running" & vbCr & "【分類】 IT" & vbCr & "【用例・解説】 He runs a program. http://example.com/run", w.EntryContent.Text)
+        Assert.Equal("run  [動詞]" & vbLf & "      ①走る" & vbLf & "      ②実行する" & vbLf & "【語尾変化】 ran runs running" & vbLf & "【分類】 IT" & vbLf & "【用例・解説】 He runs a program. http://example.com/run", w.EntryContent.Text)
         w.KeyEntry.Text = "v"
         Assert.Equal(2, w.GlossaryWindow.SelectedIndex)
         Assert.StartsWith("valve  [名詞]", w.EntryContent.Text)

@@ -1,8 +1,10 @@
 Namespace Global.xTerminology
     ''' <summary>
     ''' The small routines every part shares: paths, part-of-speech names, the lines the lists
-    ''' show, word forms and the wait of the splash. Lines are broken with vbCr alone, so a
-    ''' position counted in the string is the position in the RichTextBox that shows it.
+    ''' show, word forms and the wait of the splash. A line break is one character, so a
+    ''' position counted in the string is the position in the RichTextBox that shows it: the
+    ''' lists end their lines with vbLf (a RichTextBox under Mono breaks lines at vbLf only), and
+    ''' cChangeConcatenation breaks with vbCr, where the term list splits its lines.
     ''' </summary>
     Public Module xtCommonSubroutine
 
@@ -234,7 +236,7 @@ Namespace Global.xTerminology
 
         ''' <summary>
         ''' One line of the item search list (項目別検索): the word, its abbreviation, and the items
-        ''' the options ask for (all of them when ItemsIncluded is 0), ended by vbCr.
+        ''' the options ask for (all of them when ItemsIncluded is 0), ended by vbLf.
         ''' </summary>
         Public Function cEditLineSingle(ByVal ent As TerminologyItem_A, ByVal opt As TermViewOption) As String
             If ent Is Nothing Then Return ""
@@ -249,7 +251,7 @@ Namespace Global.xTerminology
             If all OrElse opt.ListingOriginal = 1 Then s &= sItem("出典", ent.Original)
             If all OrElse opt.ListingClass = 1 Then s &= sItem("分類", ent.TermClass)
             If all OrElse opt.ListingExample = 1 Then s &= sItem("用例・解説", ent.Example)
-            Return s.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ") & vbCr
+            Return s.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ") & vbLf
         End Function
 
         ''' <summary>The whole entry, an item a line, as the warehouse shows the chosen entry.</summary>
@@ -258,21 +260,21 @@ Namespace Global.xTerminology
             Dim s As String = ent.Eword
             If ent.Abbreviation <> "" Then s &= " (" & ent.Abbreviation & ")"
             If ent.part <> "" Then s &= "  [" & cTransPartEJ(ent.part) & "]"
-            s &= vbCr & "      " & cChangeConcatenation(ent.Jword, 6)
+            s &= vbLf & "      " & cChangeConcatenation(ent.Jword, 6).Replace(vbCr, vbLf)
             Dim items(,) As String = {{"レベル", ent.Level}, {"語尾変化", sFlections(ent)}, {"出典", ent.Original}, _
                 {"分類", ent.TermClass}, {"用例・解説", ent.Example}, {"パターン", ent.Pattern}, _
                 {"優先度", ent.Priority}, {"別形", ent.AnotherForm}, {"助詞", Trim(ent.Particle1 & " " & ent.Particle2)}, _
                 {"意味", Trim(ent.Meaning1 & " " & ent.Meaning2 & " " & ent.Meaning3)}}
             For i As Integer = 0 To items.GetLength(0) - 1
-                If items(i, 1) <> "" Then s &= vbCr & "【" & items(i, 0) & "】 " & cPadSpace(items(i, 1), 6)
+                If items(i, 1) <> "" Then s &= vbLf & "【" & items(i, 0) & "】 " & cPadSpace(items(i, 1), 6)
             Next
-            If ent.Letter = "1" Then s &= vbCr & "◎大小文字を区別"
+            If ent.Letter = "1" Then s &= vbLf & "◎大小文字を区別"
             Return s
         End Function
 
-        ''' <summary>One entry of the sample list (用例): the word and its translations, ended by vbCr.</summary>
+        ''' <summary>One entry of the sample list (用例): the word and its translations, ended by vbLf.</summary>
         Public Function cEditSampleEntry(ByVal ent As TerminologyItem_A) As String
-            Return ent.Eword & "  " & ent.Jword & vbCr
+            Return ent.Eword & "  " & ent.Jword & vbLf
         End Function
 
         ''' <summary>
@@ -284,11 +286,11 @@ Namespace Global.xTerminology
             If seq = 1 AndAlso total <= 1 Then
                 s = ent.Abbreviation & "  "
             Else
-                s = If(seq = 1, ent.Abbreviation & vbCr, "") & "    " & seq & ". "
+                s = If(seq = 1, ent.Abbreviation & vbLf, "") & "    " & seq & ". "
             End If
             s &= ent.Eword
             If ent.part <> "" Then s &= "  [" & cGetPartName_E(ent.part) & "]"
-            Return s & "  " & cChangeConcatenation(ent.Jword, 1).Replace(vbCr, "") & vbCr
+            Return s & "  " & cChangeConcatenation(ent.Jword, 1).Replace(vbCr, "") & vbLf
         End Function
 
         ' "  【name】 value" when value is not empty.
