@@ -15,7 +15,7 @@ Public Class ListTests
 
     Private Shared ReadOnly Results As New Lazy(Of Dictionary(Of String, String))(
         Function()
-            Dim data As String = StartTests.JobData()
+            Dim data As String = MainWindow.JobData()
             Dim tob As String = Path.Combine(data, "terms.tob")
             File.WriteAllText(tob, File.ReadAllText(tob).Replace("central processing unit" & vbTab,
                 "3 dimensional" & vbTab & "三次元" & vbTab & "名詞" & New String(CChar(vbTab), 10) & "3D" & vbLf & "central processing unit" & vbTab))

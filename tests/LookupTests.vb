@@ -11,7 +11,7 @@ Public Class LookupTests
     Private Const Text As String = "Check the valve." & vbCrLf & "The central processing unit runs the CPU."
 
     Private Shared ReadOnly Results As New Lazy(Of Dictionary(Of String, String))(
-        Function() MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(StartTests.JobData(), "project.prj") & """",
+        Function() MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(MainWindow.JobData(), "project.prj") & """",
             "LookupTests.LooksUpTheClipboard", "LookupTests.CancelStopsTheLookUp", "LookupTests.DisplaySettingsRedrawTheLists",
             "LookupTests.ExamplesAndContextMenu", "LookupTests.WebLookUps", "LookupTests.ExamplesMergeIgnoringCase"))
 

@@ -45,6 +45,16 @@ Public Module MainWindow
         Assert.True(results(job) = "PASS " & job, results(job))
     End Sub
 
+    ''' <summary>A fresh copy of tests/data/jobs: the projects and their glossaries.</summary>
+    Public Function JobData(<Runtime.CompilerServices.CallerFilePath> Optional ByVal here As String = "") As String
+        Dim dir As String = IO.Path.Combine(NewHome(), "jobs")
+        IO.Directory.CreateDirectory(dir)
+        For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(IO.Path.GetDirectoryName(here), "data", "jobs"))
+            IO.File.Copy(f, IO.Path.Combine(dir, IO.Path.GetFileName(f)))
+        Next
+        Return dir
+    End Function
+
     Public Function NewHome() As String
         Dim home As String = IO.Path.Combine(IO.Path.GetTempPath(), "termview-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(home)

@@ -8,7 +8,7 @@ Public Class ProjectTests
 
     Private Shared ReadOnly Jobs() As String = {"ProjectTests.Detail", "ProjectTests.EditMembers", "ProjectTests.SaveAndReopen", "ProjectTests.NewProjectAndClose"}
     Private Shared ReadOnly Results As New Lazy(Of Dictionary(Of String, String))(
-        Function() MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(StartTests.JobData(), "project.prj") & """", Jobs))
+        Function() MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(MainWindow.JobData(), "project.prj") & """", Jobs))
 
     <Fact> Public Sub DetailShowsTheFileAndItsPermissions()
         MainWindow.Check(Results.Value, Jobs(0))

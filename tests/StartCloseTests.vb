@@ -16,7 +16,7 @@ Public Class StartCloseTests
     Private Shared ReadOnly Runs As New Lazy(Of Dictionary(Of String, String))(
         Function()
             Home = MainWindow.NewHome()
-            Directory.Move(StartTests.JobData(), Data)
+            Directory.Move(MainWindow.JobData(), Data)
             Dim results As Dictionary(Of String, String) = MainWindow.Run(Home, """" & Path.Combine(Data, "project.prj") & """",
                 "StartCloseTests.Started", "StartCloseTests.SearchOptions", "StartCloseTests.AboutBox", "StartCloseTests.CloseWindow")
             For Each r In MainWindow.Run(Home, "", "StartCloseTests.Reopened", "StartCloseTests.OptionsRestored", "StartCloseTests.MenuExit")
@@ -199,7 +199,7 @@ Public Class DirectStartTests
         Function()
             Dim folder As String = Path.GetDirectoryName(New Uri(Assembly.GetExecutingAssembly().CodeBase).LocalPath)
             Dim name As String = "startjobs-" & Guid.NewGuid().ToString("N") & ".tob"
-            File.Copy(Path.Combine(StartTests.JobData(), "terms.tob"), Path.Combine(folder, name))
+            File.Copy(Path.Combine(MainWindow.JobData(), "terms.tob"), Path.Combine(folder, name))
             Try
                 Return MainWindow.Run(MainWindow.NewHome(), name, "DirectStartTests.GlossaryOpened", "DirectStartTests.CloseQuestions")
             Finally
