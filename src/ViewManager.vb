@@ -457,7 +457,7 @@ L0:
         '
         ' not terminate
         gCloseApp = False
-        ' Only -1 from gEndApp allows closing; any other value keeps the application open.
+        ' -1 from gEndApp (the user chose to stay) keeps the application open; any other value allows closing.
         If ret = -1 Then gCloseApp = True
         Exit Function
 ' After an error Resume Next continues, so the value set so far is returned.
