@@ -34,10 +34,7 @@ Namespace Global.xTerminology
                 If line.StartsWith(";") Then Continue For
                 Dim f As String() = Csv.gUnpack(line, vbTab, """")
                 ReDim Preserve f(20)
-                ' Reordered into the layout of TerminologyItem_A.New(fmt, rd).
-                Dim ent As New TerminologyItem_A(0, New String() {f(0), f(2), f(1), f(12), f(11), f(3), f(4), f(5), f(6), f(7), _
-                    f(8), f(9), f(10), f(13), f(14), f(15), f(16), f(17), f(18), f(19), f(20)})
-                If warehouse.gAdd(ent) = -1 Then Exit For
+                If warehouse.gAdd(TobFileManager.sEntry(f, f(2))) = -1 Then Exit For
                 n += 1
             Next
             progressBar.Visible = False
@@ -50,9 +47,7 @@ Namespace Global.xTerminology
             Dim lines As New List(Of String) From {";;LVEJ"}
             progressBar.Minimum = 0 : progressBar.Value = 0 : progressBar.Maximum = items.Count : progressBar.Visible = True
             For Each e As TerminologyItem_A In items
-                lines.Add(Csv.gPack(New String() {e.Eword, e.Jword, e.part, e.Letter, e.Flection1, e.Flection2, e.Flection3, e.Flection4, _
-                    e.Original, e.TermClass, e.Example, e.Level, e.Abbreviation, e.Pattern, e.Priority, e.AnotherForm, _
-                    e.Particle1, e.Particle2, e.Meaning1, e.Meaning2, e.Meaning3}, vbTab, """"))
+                lines.Add(Csv.gPack(TobFileManager.sColumns(e, e.part), vbTab, """"))
                 progressBar.Value += 1
             Next
             System.IO.File.WriteAllLines(fname, lines, System.Text.Encoding.Default)

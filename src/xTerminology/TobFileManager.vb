@@ -114,10 +114,7 @@ Namespace Global.xTerminology
             Next
             Writer.WriteLine()
             For Each ent As TerminologyItem_A In Items
-                Writer.WriteLine(csv.gPack(New String() {ent.Eword, ent.Jword, cTransPartEJ(ent.part), ent.Letter,
-                    ent.Flection1, ent.Flection2, ent.Flection3, ent.Flection4, ent.Original, ent.TermClass,
-                    ent.Example, ent.Level, ent.Abbreviation, ent.Pattern, ent.Priority, ent.AnotherForm,
-                    ent.Particle1, ent.Particle2, ent.Meaning1, ent.Meaning2, ent.Meaning3}, vbTab, """"))
+                Writer.WriteLine(csv.gPack(sColumns(ent, cTransPartEJ(ent.part)), vbTab, """"))
             Next
             Writer.Close()
             Writer = Nothing
@@ -147,19 +144,7 @@ Namespace Global.xTerminology
                     Dim f() As String = csv.gUnpack(recs(r), vbTab, """")
                     If f.Length < 2 OrElse f(0) = "" Then Return 4
                     ReDim Preserve f(20)
-                    For i As Integer = 0 To 20
-                        If f(i) Is Nothing Then f(i) = ""
-                    Next
-                    Dim ent As New TerminologyItem_A
-                    With ent
-                        .Eword = f(0) : .Jword = f(1) : .part = cTransPartJE(f(2)) : .Letter = f(3)
-                        .Flection1 = f(4) : .Flection2 = f(5) : .Flection3 = f(6) : .Flection4 = f(7)
-                        .Original = f(8) : .TermClass = f(9) : .Example = f(10) : .Level = f(11)
-                        .Abbreviation = f(12) : .Pattern = f(13) : .Priority = f(14) : .AnotherForm = f(15)
-                        .Particle1 = f(16) : .Particle2 = f(17)
-                        .Meaning1 = f(18) : .Meaning2 = f(19) : .Meaning3 = f(20)
-                    End With
-                    Items.Add(ent)
+                    Items.Add(sEntry(f, cTransPartJE(f(2))))
                 End If
             Next
             FileSize = New IO.FileInfo(file).Length
@@ -231,6 +216,19 @@ Namespace Global.xTerminology
             Array.Sort(Keys, KeyIdx, StringComparer.OrdinalIgnoreCase)
             Array.Sort(Abbs, AbbIdx, StringComparer.Ordinal)
         End Sub
+
+        ''' <summary>The 21 columns of an entry line (the warehouse's TAB export), with part as given.</summary>
+        Friend Shared Function sColumns(ByVal e As TerminologyItem_A, ByVal part As String) As String()
+            Return New String() {e.Eword, e.Jword, part, e.Letter, e.Flection1, e.Flection2, e.Flection3, e.Flection4,
+                e.Original, e.TermClass, e.Example, e.Level, e.Abbreviation, e.Pattern, e.Priority, e.AnotherForm,
+                e.Particle1, e.Particle2, e.Meaning1, e.Meaning2, e.Meaning3}
+        End Function
+
+        ''' <summary>The entry of those 21 columns (f holds at least 21 items), with part as given.</summary>
+        Friend Shared Function sEntry(ByVal f() As String, ByVal part As String) As TerminologyItem_A
+            Return New TerminologyItem_A(0, New String() {f(0), part, f(1), f(12), f(11), f(3), f(4), f(5), f(6), f(7),
+                f(8), f(9), f(10), f(13), f(14), f(15), f(16), f(17), f(18), f(19), f(20)})
+        End Function
 #End Region
 
 #Region " Lists "
