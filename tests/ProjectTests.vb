@@ -39,7 +39,7 @@ Public Class ProjectTests
     End Sub
 
     ''' <summary>Clicks 詳細 on the row and returns the frmTobDetail it showed, closed by 閉じる; every
-    ''' label on its tabs is tall enough for its text (Mono draws nothing in one that is not).</summary>
+    ''' label on its tabs is as tall as its font's line (Mono draws nothing in one that is lower).</summary>
     Private Shared Function Detail(ByVal row As Integer) As frmTobDetail
         Dim shown As frmTobDetail = Nothing
         Dialogs.Actions.Enqueue(Sub(f)
@@ -48,7 +48,7 @@ Public Class ProjectTests
                                 End Sub)
         Click(Panel.Button10, row)
         Assert.Empty(shown.SSTab1.TabPages.Cast(Of TabPage)().SelectMany(Function(t) t.Controls.OfType(Of Label)()).
-                     Where(Function(l) l.PreferredHeight > l.Height).Select(Function(l) l.Name))
+                     Where(Function(l) l.Font.Height > l.ClientSize.Height).Select(Function(l) l.Name))
         Return shown
     End Function
 
