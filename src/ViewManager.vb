@@ -260,7 +260,7 @@ L0:
             ' Only the first argument decides the mode; the result of cFileExpander is compared
             ' with "prj" and "tob", ignoring case.
             If StrComp(cFileExpander(argv(0)), "prj", vbTextCompare) = 0 Then
-                test = argv(0)
+                test = IO.Path.GetFullPath(argv(0))
             ElseIf StrComp(cFileExpander(argv(0)), "tob", vbTextCompare) = 0 Then
                 Call clsProjectManager.gDirectInitiation(argv)
                 direct = True        'set Flag
@@ -517,7 +517,7 @@ L0:
                 ' Without Unicode text on the clipboard, the source becomes empty and the run
                 ' continues with no terms.
                 Dim ido As IDataObject = Clipboard.GetDataObject
-                If ido.GetDataPresent(DataFormats.UnicodeText, True) Then
+                If ido IsNot Nothing AndAlso ido.GetDataPresent(DataFormats.UnicodeText, True) Then
                     ' Clipboard has data
                     currentcursor = System.Windows.Forms.Cursor.Current
                     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -1234,7 +1234,7 @@ L0:
             With ViewSourceControl
                 .SelectionStart = 0
                 .SelectionLength = .Text.Length
-                .SelectionFont = New Font(Me.SourceListFontType, Me.MyFontSize, Me.MyFontStyle)
+                .Font = New Font(Me.SourceListFontType, Me.MyFontSize, Me.MyFontStyle)
                 .SelectionLength = 0
             End With
         End If
@@ -1243,7 +1243,7 @@ L0:
                 .SelectionStart = 0
                 .SelectionLength = .Text.Length
                 ' The term and sample lists use one point less than the source text.
-                .SelectionFont = New Font(Me.TermListFontType, Me.MyFontSize - 1, Me.MyFontStyle)
+                .Font = New Font(Me.TermListFontType, Me.MyFontSize - 1, Me.MyFontStyle)
                 .SelectionLength = 0
             End With
         End If
@@ -1251,7 +1251,7 @@ L0:
             With ViewSampleControl
                 .SelectionStart = 0
                 .SelectionLength = .Text.Length
-                .SelectionFont = New Font(Me.SampleListFontType, Me.MyFontSize - 1, Me.MyFontStyle)
+                .Font = New Font(Me.SampleListFontType, Me.MyFontSize - 1, Me.MyFontStyle)
                 .SelectionLength = 0
             End With
         End If

@@ -658,7 +658,7 @@ Public Class TermListManager
             .SelectionLength = .Text.Length
             ' Applies the font to the whole text, then collapses the selection so no text
             ' stays highlighted.
-            .SelectionFont = New Font(MyFontType, CSng(MyFontSize), MyFontStyle)
+            .Font = New Font(MyFontType, CSng(MyFontSize), MyFontStyle)
             .SelectionLength = 0
         End With
 
@@ -1187,7 +1187,7 @@ Public Class AbbrevManager
         With uiWindow
             .SelectionStart = 0
             .SelectionLength = .Text.Length
-            .SelectionFont = New Font(MyFontType, CSng(MyFontSize), MyFontStyle)
+            .Font = New Font(MyFontType, CSng(MyFontSize), MyFontStyle)
             .SelectionLength = 0
 
         End With

@@ -635,6 +635,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub TermScroll_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TermScroll.MouseWheel
+        Call TermListWindow_MouseWheel(sender, e)
     End Sub
 
     Private Sub TermScroll_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles TermScroll.Scroll

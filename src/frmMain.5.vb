@@ -86,6 +86,9 @@ Partial Public Class frmMain
         Else
             preWindowState = Me.WindowState
         End If
+        ' The splitters are set again now that the window has its final size: in the constructor
+        ' the split containers still have their designer size, and grow the distances with them.
+        Call sSetSplitter()
     End Sub
 
     '*********************************************************************************

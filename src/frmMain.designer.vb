@@ -671,6 +671,7 @@ Partial Class frmMain
         Me.RetKey.Name = "RetKey"
         Me.RetKey.Size = New System.Drawing.Size(133, 37)
         Me.RetKey.ToolTipText = "検索キー"
+        Me.RetKey.TextBox.MinimumSize = New System.Drawing.Size(133, 0)
         '
         'GetExample
         '
@@ -791,7 +792,7 @@ Partial Class frmMain
         Me.TobResetButton.ForeColor = System.Drawing.Color.Maroon
         Me.TobResetButton.Location = New System.Drawing.Point(511, 396)
         Me.TobResetButton.Name = "TobResetButton"
-        Me.TobResetButton.Size = New System.Drawing.Size(95, 26)
+        Me.TobResetButton.Size = New System.Drawing.Size(95, 29)
         Me.TobResetButton.TabIndex = 51
         Me.TobResetButton.Text = "リセット"
         Me.TobResetButton.UseVisualStyleBackColor = False
@@ -849,7 +850,7 @@ Partial Class frmMain
         Me.SelectButton.Location = New System.Drawing.Point(413, 396)
         Me.SelectButton.Margin = New System.Windows.Forms.Padding(4)
         Me.SelectButton.Name = "SelectButton"
-        Me.SelectButton.Size = New System.Drawing.Size(95, 26)
+        Me.SelectButton.Size = New System.Drawing.Size(95, 29)
         Me.SelectButton.TabIndex = 37
         Me.SelectButton.Text = "絞り込み"
         Me.SelectButton.UseVisualStyleBackColor = False
@@ -944,7 +945,7 @@ Partial Class frmMain
         Me.Label6.Location = New System.Drawing.Point(412, 273)
         Me.Label6.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(84, 18)
+        Me.Label6.Size = New System.Drawing.Size(84, 19)
         Me.Label6.TabIndex = 30
         Me.Label6.Text = "検索方法"
         Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -953,6 +954,7 @@ Partial Class frmMain
         '
         Me.RetrieveMethod.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.RetrieveMethod.FormattingEnabled = True
+        Me.RetrieveMethod.ItemHeight = 20
         Me.RetrieveMethod.Location = New System.Drawing.Point(501, 270)
         Me.RetrieveMethod.Margin = New System.Windows.Forms.Padding(4)
         Me.RetrieveMethod.Name = "RetrieveMethod"
@@ -975,7 +977,7 @@ Partial Class frmMain
         Me.Label4.Location = New System.Drawing.Point(412, 241)
         Me.Label4.Margin = New System.Windows.Forms.Padding(4, 0, 4, 0)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(84, 18)
+        Me.Label4.Size = New System.Drawing.Size(84, 19)
         Me.Label4.TabIndex = 27
         Me.Label4.Text = "検索項目"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
@@ -984,6 +986,7 @@ Partial Class frmMain
         '
         Me.RetrieveItem.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.RetrieveItem.FormattingEnabled = True
+        Me.RetrieveItem.ItemHeight = 20
         Me.RetrieveItem.Location = New System.Drawing.Point(501, 237)
         Me.RetrieveItem.Margin = New System.Windows.Forms.Padding(4)
         Me.RetrieveItem.Name = "RetrieveItem"
@@ -1598,6 +1601,7 @@ Partial Class frmMain
         Me.RetKey2.Name = "RetKey2"
         Me.RetKey2.Size = New System.Drawing.Size(159, 27)
         Me.RetKey2.ToolTipText = "検索キー"
+        Me.RetKey2.TextBox.MinimumSize = New System.Drawing.Size(159, 0)
         '
         'ToolStripSplitButton2
         '

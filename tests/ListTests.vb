@@ -6,7 +6,8 @@ Imports System.Xml.Linq
 ''' The lists of the main window as a user runs them: 項目別検索 (tab 2, TermListManager),
 ''' 略語検索 (tab 3, AbbrevManager) and the term warehouse (frmTermWarehouse, WarehouseKeeper),
 ''' all in one child window started with the job project. terms.tob of this copy gets one more
-''' entry, "3 dimensional" (3D), for the 記号・数字 button.
+''' entry, "3 dimensional" (3D), for the 記号・数字 button, and the project lists items.tob too,
+''' whose one entry Mono's RichTextBox once failed to lay out.
 ''' </summary>
 Public Class ListTests
 
@@ -19,6 +20,8 @@ Public Class ListTests
             Dim tob As String = Path.Combine(data, "terms.tob")
             File.WriteAllText(tob, File.ReadAllText(tob).Replace("central processing unit" & vbTab,
                 "3 dimensional" & vbTab & "三次元" & vbTab & "名詞" & New String(CChar(vbTab), 10) & "3D" & vbLf & "central processing unit" & vbTab))
+            Dim prj As String = Path.Combine(data, "project.prj")
+            File.WriteAllText(prj, File.ReadAllText(prj).Replace("</Project>", "<Member>items.tob" & New String(CChar(vbTab), 4) & "</Member></Project>"))
             Return MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(data, "project.prj") & """", Jobs)
         End Function)
 
@@ -49,10 +52,13 @@ Public Class ListTests
     End Function
 
     Public Shared Sub ItemSearch(ByVal form As frmMain)
+        ' items.tob is listed while the tab is hidden, and the tab opens on it.
+        form.TOBlist.SelectedIndex = 2
         form.TabControl1.SelectTab(1)
+        Assert.StartsWith("bearing  [n]  項目" & vbLf & "** End of List **", form.TermListWindow.Text)
         ' Both glossaries are offered; locked.tob refuses listing and is left out of the total.
-        Assert.Equal(New String() {"terms.tob", "locked.tob"}, form.TOBlist.Items.Cast(Of String)().ToArray())
-        Assert.Equal("5件", form.AllCount.Text)
+        Assert.Equal(New String() {"terms.tob", "locked.tob", "items.tob"}, form.TOBlist.Items.Cast(Of String)().ToArray())
+        Assert.Equal("6件", form.AllCount.Text)
         form.TOBlist.SelectedIndex = 1
         Assert.Equal("この訳語集TOBファイルのTOB全体リストの表示は許可されていません。", form.TermListWindow.Text)
         form.TOBlist.SelectedIndex = 0
@@ -116,6 +122,9 @@ Public Class ListTests
         Raise(form, "TermListWindow_MouseWheel", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 120))
         Assert.Equal(1, form.TermScroll.Value)
         Assert.StartsWith("central processing unit (CPU)", AtCaret(form))
+        ' Over the list the hover gives the bar the focus, and Mono hands the wheel to it.
+        Raise(form, "TermScroll_MouseWheel", down)
+        Assert.Equal("data base  [n]  データベース", AtCaret(form))
     End Sub
 
     Public Shared Sub Abbreviations(ByVal form As frmMain)

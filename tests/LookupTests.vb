@@ -66,6 +66,10 @@ Public Class LookupTests
     End Sub
 
     Public Shared Sub LooksUpTheClipboard(ByVal form As frmMain)
+        ' An empty clipboard gives an empty run, not an error.
+        Clipboard.Clear()
+        form.InputText.PerformClick()
+        Assert.Empty(Dialogs.Messages)
         Input(form, Text)
         Dim list As String = form.TermList.Text
         ' both glossaries, a multi-word term, an inflected form (transparent), an abbreviation
@@ -162,6 +166,8 @@ Public Class LookupTests
         form.RetKey.Text = "unit"
         form.GetExample2.PerformClick()
         Assert.Equal("【unitの用例】" & vbLf & "central processing unit  中央処理装置" & vbLf, form.SampleList.Text)
+        form.GetExample1.PerformClick()
+        Assert.DoesNotContain("central processing unit", form.SampleList.Text)
         ' a click on the inflected "runs" in the source: the list goes to "run", its examples shown
         Press(form, form.SourceText, Text.IndexOf("runs") + 1, MouseButtons.Left)
         Assert.Equal(form.TermList.Text.IndexOf("run  v."), form.TermList.SelectionStart)

@@ -5,7 +5,8 @@ Imports Xunit
 ''' Runs the real frmMain in a child process of this test assembly. The program reads its own
 ''' command line (Command()) as it starts, and in the test host that line holds the host's own
 ''' arguments, so the window is started as a user starts it: a new process with the project, or
-''' nothing, on its command line, and a home folder of its own for its settings. There the jobs
+''' nothing, on its command line, and a home folder of its own for its settings, also its working
+''' folder. There the jobs
 ''' named in TERMVIEW_JOBS run one after
 ''' another on the one window, and each prints PASS or FAIL with its message. A job is named
 ''' Class.Method: a Public Shared Sub of a test class taking the frmMain.
@@ -18,7 +19,7 @@ Public Module MainWindow
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         info.RedirectStandardError = True
-        info.WorkingDirectory = IO.Path.GetDirectoryName(exe)
+        info.WorkingDirectory = home
         info.EnvironmentVariables("HOME") = home
         info.EnvironmentVariables("XDG_CONFIG_HOME") = IO.Path.Combine(home, ".config")
         info.EnvironmentVariables("XDG_DATA_HOME") = IO.Path.Combine(home, ".local", "share")

@@ -2,13 +2,14 @@ Imports System.IO
 
 ''' <summary>
 ''' The project registry (menu プロジェクト → プロジェクト登録簿を開く): frmProject's buttons through
-''' ProjectManager and TobController, in one child started with tests/data/jobs/project.prj.
+''' ProjectManager and TobController, in one child started in a copy of tests/data/jobs with the
+''' bare name project.prj on its command line.
 ''' </summary>
 Public Class ProjectTests
 
     Private Shared ReadOnly Jobs() As String = {"ProjectTests.Detail", "ProjectTests.EditMembers", "ProjectTests.SaveAndReopen", "ProjectTests.NewProjectAndClose"}
     Private Shared ReadOnly Results As New Lazy(Of Dictionary(Of String, String))(
-        Function() MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(MainWindow.JobData(), "project.prj") & """", Jobs))
+        Function() MainWindow.Run(MainWindow.JobData(), "project.prj", Jobs))
 
     <Fact> Public Sub DetailShowsTheFileAndItsPermissions()
         MainWindow.Check(Results.Value, Jobs(0))

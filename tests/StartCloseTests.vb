@@ -102,7 +102,7 @@ Public Class StartCloseTests
                                     about.OKbutton.PerformClick()
                                 End Sub)
         form.MenuVerjon.PerformClick()
-        Assert.Equal({"TermView", "Version 1.0.0", "Copyright(C) By Copyright © TermView developers"}, texts)
+        Assert.Equal({"TermView", "Version 1.0.0", "Copyright(C) By TermView developers"}, texts)
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is frmAboutMe)
     End Sub
 
@@ -131,6 +131,9 @@ Public Class StartCloseTests
         Assert.StartsWith("＊　クリップボードに英文をコピーして", form.TermList.Text)
         Assert.Equal(New Size(700, 650), form.ClientSize)
         Assert.Equal(New Point(40, 60), form.Location)
+        ' The splitter comes back where it was saved (Mono's SplitContainer may round it down a pixel).
+        Dim saved As Integer = TermView.My.MySettings.Default.mSpltDistance1
+        Assert.InRange(form.MainSplitter.SplitterDistance, saved - 1, saved)
         Assert.Equal(2, form.TabControl1.SelectedIndex)
         Assert.Equal("A", form.ListOrder.Text)
         Assert.Equal("小", form.CharSize.Text)
@@ -197,14 +200,9 @@ Public Class DirectStartTests
 
     Private Shared ReadOnly Runs As New Lazy(Of Dictionary(Of String, String))(
         Function()
-            Dim folder As String = Path.GetDirectoryName(New Uri(Assembly.GetExecutingAssembly().CodeBase).LocalPath)
-            Dim name As String = "startjobs-" & Guid.NewGuid().ToString("N") & ".tob"
-            File.Copy(Path.Combine(MainWindow.JobData(), "terms.tob"), Path.Combine(folder, name))
-            Try
-                Return MainWindow.Run(MainWindow.NewHome(), name, "DirectStartTests.GlossaryOpened", "DirectStartTests.CloseQuestions")
-            Finally
-                File.Delete(Path.Combine(folder, name))
-            End Try
+            Dim home As String = MainWindow.NewHome()
+            File.Copy(Path.Combine(MainWindow.JobData(), "terms.tob"), Path.Combine(home, "startjobs.tob"))
+            Return MainWindow.Run(home, "startjobs.tob", "DirectStartTests.GlossaryOpened", "DirectStartTests.CloseQuestions")
         End Function)
 
     ''' <summary>原文入力 with Shift: the look-up of the text already in the source pane.</summary>

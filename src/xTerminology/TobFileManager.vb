@@ -513,7 +513,7 @@ Namespace Global.xTerminology
         Private Function sHasWord(ByVal e As String, ByVal f As String, ByVal anywhere As Boolean) As Boolean
             Dim p As Integer = e.IndexOf(f, IC)
             Do While p >= 0
-                If (p = 0 OrElse Not Char.IsLetterOrDigit(e(p - 1))) AndAlso sWordEnds(e, p + f.Length) Then Return True
+                If (p = 0 OrElse anywhere AndAlso Not Char.IsLetterOrDigit(e(p - 1))) AndAlso sWordEnds(e, p + f.Length) Then Return True
                 If Not anywhere Then Exit Do
                 p = e.IndexOf(f, p + 1, IC)
             Loop
