@@ -656,8 +656,8 @@ Public Class TermListManager
         With uiWindow
             .SelectionStart = 0
             .SelectionLength = .Text.Length
-            ' Applies the font to the whole text, then collapses the selection so no text
-            ' stays highlighted.
+            ' The box's own font applies to the whole text, so the text has no font but the box's;
+            ' the caret goes back to the start with no text highlighted.
             .Font = New Font(MyFontType, CSng(MyFontSize), MyFontStyle)
             .SelectionLength = 0
         End With

@@ -22,7 +22,7 @@ Public Class ListTests
                 "3 dimensional" & vbTab & "三次元" & vbTab & "名詞" & New String(CChar(vbTab), 10) & "3D" & vbLf & "central processing unit" & vbTab))
             Dim prj As String = Path.Combine(data, "project.prj")
             File.WriteAllText(prj, File.ReadAllText(prj).Replace("</Project>", "<Member>items.tob" & New String(CChar(vbTab), 4) & "</Member></Project>"))
-            Return MainWindow.Run(MainWindow.NewHome(), """" & Path.Combine(data, "project.prj") & """", Jobs)
+            Return MainWindow.Run(MainWindow.NewHome(), """" & prj & """", Jobs)
         End Function)
 
     <Fact> Public Sub ItemSearchListsJumpsRetrievesNarrowsAndResets()
@@ -56,7 +56,7 @@ Public Class ListTests
         form.TOBlist.SelectedIndex = 2
         form.TabControl1.SelectTab(1)
         Assert.StartsWith("bearing  [n]  項目" & vbLf & "** End of List **", form.TermListWindow.Text)
-        ' Both glossaries are offered; locked.tob refuses listing and is left out of the total.
+        ' All three glossaries are offered; locked.tob refuses listing and is left out of the total.
         Assert.Equal(New String() {"terms.tob", "locked.tob", "items.tob"}, form.TOBlist.Items.Cast(Of String)().ToArray())
         Assert.Equal("6件", form.AllCount.Text)
         form.TOBlist.SelectedIndex = 1

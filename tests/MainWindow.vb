@@ -6,9 +6,8 @@ Imports Xunit
 ''' command line (Command()) as it starts, and in the test host that line holds the host's own
 ''' arguments, so the window is started as a user starts it: a new process with the project, or
 ''' nothing, on its command line, and a home folder of its own for its settings, also its working
-''' folder. There the jobs
-''' named in TERMVIEW_JOBS run one after
-''' another on the one window, and each prints PASS or FAIL with its message. A job is named
+''' folder. There the jobs named in TERMVIEW_JOBS run one after another on the one window, and
+''' each prints PASS or FAIL with its message. A job is named
 ''' Class.Method: a Public Shared Sub of a test class taking the frmMain.
 ''' </summary>
 Public Module MainWindow
