@@ -536,6 +536,7 @@ Public Class WarehouseKeeper
         Dim Index As Integer
 
         Index = TerminologyItems.BinarySearch(key)
+        If Index < 0 Then Return (Nothing)
         Return (CType(TerminologyItems.Item(Index).clone, xTerminology.TerminologyItem_A))
 
     End Function
@@ -559,7 +560,7 @@ Public Class WarehouseKeeper
         If Not IsNothing(gw) Then uiGlsWindow = gw
         If Not IsNothing(ke) Then uiKeyEntry = ke
         If Not IsNothing(prg) Then uiGlsProgress = prg
-        uiGlsProgress.Visible = False       '## 0711
+        If Not IsNothing(prg) Then uiGlsProgress.Visible = False       '## 0711
         gRefresh()                  '## 0418
 
     End Sub
@@ -716,6 +717,7 @@ Public Class WarehouseKeeper
             Items = CType(clsXmlDocument.gReadSourceFile_II(Me, fname, uiGlsProgress), Integer)
         Catch
             MsgBox(fname & "は不正な訳語集ファイルです。", , "訳語集ファイル・エラー")
+            Return (-1)
         End Try
 
         If op Then
@@ -1002,6 +1004,7 @@ Public Class WarehouseKeeper
         Dim NoWordCount, j As Integer
         Dim ErrMsg As String
         Dim tf As New xTerminology.TobFileManager  '1125
+        Dim opened As Boolean
 
 
         Try
@@ -1021,6 +1024,7 @@ Public Class WarehouseKeeper
             tf.EditorsMemoHD2 = m_EditorsMemo
             '-------------------------------------------------
             If tf.gOpenNew(path, TerminologyItems.Count) = -1 Then Return (-1) '## 1218
+            opened = True
             m_TobPath = path    '## 1019
 
             uiGlsProgress.Minimum = 1
@@ -1056,7 +1060,7 @@ Public Class WarehouseKeeper
 
             uiGlsProgress.Visible = False '## 0610
 
-            If gWriteTOB <> -1 Then '114
+            If opened Then '114
                 tf.gClose() '1126
             End If
             tf = Nothing
@@ -1099,14 +1103,16 @@ Public Class WarehouseKeeper
         Dim n As Integer
         FS = New System.IO.FileStream(fname, System.IO.FileMode.Open)
         Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter '1125
+        bf.Binder = New EntryListBinder
 
         Try '1215
             If op Then '1217 +if op Then
+                Dim TermArray1 As ArrayList = CType(bf.Deserialize(FS), ArrayList)
+                If sRestoreLabel(TermArray1, True) = -1 Then Exit Function
                 TerminologyItems.Clear() '## 1212
 
                 '## 1127  **********BEGIN
-                TerminologyItems = CType(bf.Deserialize(FS), ArrayList) '## 1220
-                If sRestoreLabel(TerminologyItems, True) = -1 Then Exit Function
+                TerminologyItems = TermArray1 '## 1220
                 gCreateEntryIndex(False)
                 '-------------------------
 
@@ -1118,18 +1124,19 @@ Public Class WarehouseKeeper
                 Dim TermArray2 As New ArrayList(10000) '## 0704
 
                 TermArray2 = CType(bf.Deserialize(FS), ArrayList) '## 1220
-                n = TermArray2.Count
                 If sRestoreLabel(TermArray2, False) = -1 Then Exit Function
+                n = TermArray2.Count
                 TerminologyItems.AddRange(TermArray2)
                 gCreateEntryIndex(True)
                 m_Change = True
                 TermArray2 = Nothing
             End If
-            FS.Close() '## 0407
 
         Catch
             MsgBox("不正な訳語集ファイルを入力しようとしています。" _
                 & Chr(13) & Chr(13) & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
+        Finally
+            FS.Close() '## 0407
         End Try
         gRefresh()
         Return (n)
@@ -1208,11 +1215,12 @@ BigError:
         Dim str As String = ""
 
         gSearchEntry = -1
+        If TerminologyItems.Count = 0 Then Exit Function
         item = gSearchStart(wd, 0, str)
         For i = item To TerminologyItems.Count - 1 '## 1212
-            result = StrComp(wd, TerminologyItems.Item(i).entrykey, vbTextCompare)    '157 '## 1201
+            result = StrComp(wd, TerminologyItems.Item(i).Eword, vbTextCompare)    '157 '## 1201
             If result = 0 Then
-                gSearchEntry = TerminologyItems.Item(i).entryid '## 1201
+                gSearchEntry = TerminologyItems.Item(i).ID '## 1201
                 Exit For
             ElseIf result = -1 Then
                 Exit For
@@ -1331,7 +1339,7 @@ BigError:
         lo = 0
         hi = nEntry - 1
 
-        Do While lo < hi
+        Do While lo <= hi
             md = CInt((lo + hi) / 2)
             StrB = cCutOut(LCase(gReffByIndex(md, 0).Eword), "-")
             result = StrComp(StrA, StrB, vbTextCompare)
@@ -1354,9 +1362,9 @@ BigError:
                 Loop
             Case Is = 0
                 Do While md > 0
-                    md = md - 1
-                    StrB = cCutOut(LCase(gReffByIndex(md, 0).Eword), "-")
+                    StrB = cCutOut(LCase(gReffByIndex(md - 1, 0).Eword), "-")
                     If StrComp(StrA, StrB, vbTextCompare) <> 0 Then Exit Do
+                    md = md - 1
                 Loop
             Case Is = 1
                 Do Until (md >= nEntry - 1)
@@ -1379,9 +1387,9 @@ BigError:
         WL = StrA.Length
 
         lo = st
-        hi = ed
+        hi = ed - 1
         etFound = False
-        Do While lo < hi
+        Do While lo <= hi
             md = CInt((lo + hi) / 2)
 
             ent = gReffByIndex(md, 0)
@@ -1423,7 +1431,7 @@ BigError:
             AlphabetIndex(c) = -1
         Next
         For c = 0 To TerminologyItems.Count - 1        '## 1207
-            ci = Asc(StrConv(TerminologyItems.Item(c).eword, VbStrConv.ProperCase))
+            ci = Asc(StrConv(TerminologyItems.Item(c).eword & " ", VbStrConv.ProperCase))
             If ci < Asc("A") Then
                 ci = 0
             ElseIf ci > Asc("Z") Then
@@ -1842,6 +1850,9 @@ BigError:
         Dim l, ubd As Integer
         Dim dumstring As String
         Dim step2 As Integer
+        ' Label records are no entries: the entry limit of gInsert does not hold for them.
+        Dim lim As Integer = m_Limit
+        m_Limit = -1
 
         For Each dumstring In dum                                                 '#--0106
             itm = Split(dumstring, vbTab)
@@ -1857,6 +1868,7 @@ BigError:
             gInsert(p2, False) '1203
 
         Next dumstring
+        m_Limit = lim
 
     End Sub '########################
 
@@ -2266,6 +2278,7 @@ BigError:
                             Dim dt As String = "訳語エントリの形式"
                             Dim dom As MsgBoxStyle = CType(MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2, MsgBoxStyle)
                             If MsgBox(dkstr, dom, dt) = MsgBoxResult.No Then '## 1231
+                                FileClose(fn)
                                 Return (-1) '## 1220
                             End If
                         End If
@@ -2310,6 +2323,17 @@ BigError:
         Return m1
 
     End Function
+
+    ' gDesiriarize reads back only what gSiriarize writes: the list of entries. The formatter
+    ' builds no other type that a file names.
+    Private Class EntryListBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            If typeName = GetType(ArrayList).FullName Then Return GetType(ArrayList)
+            If typeName = GetType(xTerminology.TerminologyItem_A).FullName Then Return GetType(xTerminology.TerminologyItem_A)
+            Throw New System.Runtime.Serialization.SerializationException(typeName)
+        End Function
+    End Class
 
     Private Sub ArrayListContents()
         Dim i As Integer

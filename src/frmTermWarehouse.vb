@@ -219,7 +219,7 @@ RTSError:
 
             ' Only a file that already exists is checked. One with any of these attributes is
             ' refused before writing.
-            If FileSystem.Dir(filename_Imports) <> "" Then
+            If FileSystem.Dir(filename_Imports, FileAttribute.Hidden Or FileAttribute.System) <> "" Then
                 If FileSystem.GetAttr(filename_Imports) And (FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Directory) Then
                     MsgBox("ファイル： " & filename_Imports & vbLf & vbLf & "このファイルには書き込むことができません。")
                     Exit Sub

@@ -83,6 +83,12 @@ Public Class CommonTests
             Assert.Equal("Bank", endstr)
             Assert.True(wk.gIsDuplicated(1, Entry("BANKS", "x"), Nothing))
             Assert.False(wk.gIsDuplicated(1, Entry("BANKS", "y"), Nothing))
+            Assert.Equal(3, wk.gListPosition("banks", 0, 5))
+            Assert.Equal(2, wk.gSearchEntry("cash flow"))
+            ' An entry without a word counts with the symbols.
+            wk.gInsert(Entry("", "x"), True)
+            wk.gGenAlphabetIndex()
+            Assert.Equal(1, wk.twhCapital(0))
         End Using
     End Sub
 
