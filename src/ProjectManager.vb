@@ -155,6 +155,7 @@ Friend Class ProjectManager
         Dim sOpen As String, sTransparent As String, sFlection As String
         Dim ArrLine As String()
         Dim purePath As String
+        Dim oldFile() As Byte
         On Error GoTo Err_Handler
 
         '   プロジェクトにTOBメンバーが存在しない場合の処理
@@ -182,7 +183,8 @@ Friend Class ProjectManager
             End If
 
             ' The existing file is removed first and gWriteProjectFile writes it anew from
-            ' ArrLine.
+            ' ArrLine; its bytes are kept until then, for Err_Handler to put back.
+            oldFile = IO.File.ReadAllBytes(curPath)
             My.Computer.FileSystem.DeleteFile(curPath)
         End If
 
@@ -217,6 +219,7 @@ Friend Class ProjectManager
             ArrLine(fileno) = TermViewMainModule.clsTobController.tobFile(fileno) & vbTab & purePath & vbTab & sOpen & vbTab & sTransparent & vbTab & sFlection
         Next fileno
         TermViewMainModule.clsXmlDocument.gWriteProjectFile(curPath, ArrLine)
+        oldFile = Nothing
         ' Reloads what was just written so the controller state matches the saved file.
         TermViewMainModule.clsTobController.gOpenProject(curPath)
         NewProjectMode = False
@@ -231,6 +234,7 @@ Err_Handler:
             sSline = "「TOBの作成」で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
         End If
         MsgBox(sSline)
+        If oldFile IsNot Nothing Then IO.File.WriteAllBytes(curPath, oldFile)
 
     End Sub
 
@@ -382,7 +386,7 @@ Err_Handler:
         sDispItem()
         If rtn = -2 Then
             '   エラーがあったプロジェクトファイル
-            MsgBox("プロジェクトのメンバーTOBファイルにエラーが発見されました。" & vbCr & "エラーの内容は「プロジェクト登録簿」を参照してください。" & vbCr & vbCr & OldProjects(idx), MsgBoxStyle.OkOnly, "プロジェクト　エラー")
+            MsgBox("プロジェクトのメンバーTOBファイルにエラーが発見されました。" & vbCr & "エラーの内容は「プロジェクト登録簿」を参照してください。" & vbCr & vbCr & OldProjects(0), MsgBoxStyle.OkOnly, "プロジェクト　エラー")
         End If
         NewProjectMode = False
         Changed = False

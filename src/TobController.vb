@@ -155,7 +155,7 @@ Public Class TobController
             Dim n As Integer
             TransparentMode = False
             For n = 0 To TCT_Transparent.Length - 1
-                If tobTransparent(n) = TCT_Transparent(n) Then
+                If TCT_Transparent(n) Then
                     TransparentMode = True
                     Exit Property
                 End If
@@ -635,8 +635,7 @@ Public Class TobController
     End Sub
 
     ''' <summary>
-    ''' Returns False when no glossary is loaded, and it stops at the first slot whose file name
-    ''' equals fn.
+    ''' True when a slot holds file fn in folder pt; False when no glossary is loaded.
     ''' </summary>
     Public Function gIsExist(ByVal fn As String, ByVal pt As String) As Boolean
         Dim n As Integer
@@ -644,7 +643,7 @@ Public Class TobController
 
         If Not (TCT_File Is Nothing) Then
             For n = 0 To TCT_File.Length - 1
-                If TCT_File(n) = fn Then
+                If TCT_File(n) = fn AndAlso TCT_Path(n) = pt Then
                     For m = 0 To TCT_Path.Length - 1
                         If TCT_Path(m) = pt Then
                             Return True
@@ -1189,6 +1188,7 @@ Public Class TobController
             If TermViewMainModule.clsViewManager.Canceled Then
                 frmProgressBar.Visible = False
                 st = True
+                Exit Do
             End If
 
             '----文頭単語の検出

@@ -117,7 +117,7 @@ Public Class ViewManager
     ' 
     Private CurrentSequence As String = ""
     Private CurrentListType As Integer
-    Private CurrentExampleIdx As Integer
+    Private CurrentExample As TermsListEntry
     Private OptionMarkSwitch As Boolean
     Private SaveCursorPos As Integer
     Private SavePreviousCursor As Integer
@@ -475,6 +475,7 @@ L0:
 
         Dim text As String
         Dim interrupt As Boolean
+        Dim nested As Boolean
         Dim maxr As Integer
         '
         Dim currentcursor As Cursor = System.Windows.Forms.Cursor.Current
@@ -483,10 +484,11 @@ L0:
             ' The button caption doubles as the run state. While a listing runs, DoEvents calls
             ' let a second click reach this method. A caption of "中止" marks that case: only the
             ' confirmation dialog runs here, and its answer goes into Cancel for the pass already
-            ' in progress to see.
+            ' in progress to see. The button and the panels stay the running pass's.
             If frmExcButton.Text = "中止" Then
                 ' in processing Phase1   interrupt button has clicked
                 Cancel = sProcCancel()
+                nested = True
                 Exit Sub
             Else
                 ' new process
@@ -613,16 +615,16 @@ L0:
         Catch
             MsgBox("訳語検索でエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
             Call gPutMessage("訳語検索でエラーが発生")
+            ListingPhase = 0
             Exit Sub
         Finally
             ' show frame
-            If ListingPhase = 0 Then
-                ' An Exit Sub inside Try still passes through here. ListingPhase returns to 0 only
-                ' on completion or an interrupted search, so after an exception in phase 1 or 2
-                ' the three panels stay hidden.
+            If ListingPhase = 0 AndAlso Not nested Then
+                ' An Exit Sub inside Try still passes through here. ListingPhase returns to 0 on
+                ' completion, an interrupted search or an error.
                 Call sShowFrame(True)
             End If
-            frmExcButton.Text = "原文入力"
+            If Not nested Then frmExcButton.Text = "原文入力"
             ' cursor return
             System.Windows.Forms.Cursor.Current = currentcursor
         End Try
@@ -652,6 +654,7 @@ L0:
             ' clear target window
             '
             ViewSampleControl.Text = buf
+            CurrentExample = Nothing
             ' set indention
             '
             sSetIndent(ViewSampleControl, 0, 40)
@@ -956,10 +959,10 @@ L0:
             Exit Function
         End If
         ' Entries are tested in list order, and within an entry its links before its 《解説》 tag; the
-        ' first hit wins.
+        ' first hit wins. The links are in the list only when the note is inline (OtherFrame 0).
         For i = 0 To ListTable.Length - 1
             With ListTable(i)
-                If .ExampleLink IsNot Nothing AndAlso .ExampleLink.Length > 0 Then
+                If clsTermViewOption.OtherFrame = 0 AndAlso .ExampleLink IsNot Nothing AndAlso .ExampleLink.Length > 0 Then
                     '
                     ' link contains
                     '
@@ -990,9 +993,9 @@ L0:
                             Call sActivateFont(False, False, True)
                             Call sSetIndent(ViewSampleControl, 0, -1)
                             Call sMark(ViewSampleControl, .ExampleLink)
-                            ' CurrentExampleIdx tells gLinkAuxiriary which entry's links are in
-                            ' the sample window.
-                            CurrentExampleIdx = i
+                            ' CurrentExample keeps for gLinkAuxiriary the links that are in the
+                            ' sample window.
+                            CurrentExample = ListTable(i)
                         End If
                         gShowExampleAuxiriary = True
                         Exit Function
@@ -1018,9 +1021,8 @@ L0:
             Exit Function
         End If
         ' Positions here are in the sample window, where ExampleText starts at 0, so only the link
-        ' offsets are used. CurrentExampleIdx starts at 0, so before any note is shown the first
-        ' entry is tested.
-        With ListTable(CurrentExampleIdx)
+        ' offsets are used. Before any note is shown CurrentExample has no links.
+        With CurrentExample
             If .ExampleLink IsNot Nothing AndAlso .ExampleLink.Length > 0 Then
                 '
                 ' link contains
@@ -1409,10 +1411,11 @@ L0:
                     EditTable(ix + 1) = MarkTable(i)
                     ix = ix + 1
                 Else
-                    ' A blue duplicate passes its colour to the kept mark, so an old-term colour
-                    ' is not lost to a general one at the same place.
+                    ' A blue duplicate passes its colour and FixedColor to the kept mark, so an
+                    ' old-term colour is not lost to a general one at the same place.
                     If MarkTable(i).MarkColor = Color.Blue Then
                         EditTable(ix).MarkColor = Color.Blue
+                        EditTable(ix).FixedColor = True
                     End If
                 End If
             Next i
@@ -2337,7 +2340,7 @@ L0:
                     If tbl(i - 1).PartSeq = 0 Then
                         tbl(i - 1).PartSeq = 1
                         If Not tbl(i - 1).PartMarking.tag = "" Then
-                            tbl(i - 1).PartMarking.tag &= "-" & tbl(i).PartSeq
+                            tbl(i - 1).PartMarking.tag &= "-" & tbl(i - 1).PartSeq
                         End If
                     End If
                     tbl(i).PartSeq = tbl(i - 1).PartSeq + 1

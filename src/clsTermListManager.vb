@@ -402,9 +402,11 @@ Public Class TermListManager
             If Not TopOfList Then
 
                 ' vol comes back as the count actually read, and adding it keeps BufferPointer
-                ' on the same entry after the table shifts.
+                ' on the same entry after the table shifts; where fewer were left than the step,
+                ' the pointer stops at the first entry.
                 gSetText(sEditPage(vol, -1, MyListMode) & uiWindow.Text)
                 BufferPointer += vol
+                If BufferPointer < 0 Then BufferPointer = 0
 
             Else
 

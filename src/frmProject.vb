@@ -36,6 +36,7 @@ Public Class frmProject
             ' save and undo enable it again, so the project cannot be switched while member edits
             ' are pending.
             ctrlCurrentProject.Enabled = True
+            clsViewManager.gPutMessage("新規プロジェクト作成中")
 
         Catch ex As Exception
             MsgBox("「新規プロジェクト」で予期しないエラーが発生しました。" & vbCr & _
@@ -44,7 +45,6 @@ Public Class frmProject
             ' Exit Sub inside Try still runs Finally, so the flag is cleared on every path,
             ' including when the user answers No.
             clsProjectManager.EventDisabled = False
-            clsViewManager.gPutMessage("新規プロジェクト作成中")
         End Try
     End Sub
     '/*====================================== */'

@@ -72,6 +72,11 @@ Public Class ListTests
         Assert.Equal("data base  [n]  データベース", AtCaret(form))
         Raise(form, "TermScroll_Scroll", New ScrollEventArgs(ScrollEventType.SmallIncrement, 0, 1))
         Assert.StartsWith("run  [v]", AtCaret(form))
+        ' From a first match on the first entry the bar stays there.
+        form.InputCaption.Text = "3"
+        Raise(form, "TermScroll_Scroll", New ScrollEventArgs(ScrollEventType.SmallDecrement, 0, 0))
+        Assert.StartsWith("3 dimensional", AtCaret(form))
+        Assert.Empty(Dialogs.Messages)
 
         ' 検索開始: each item and each method, counted in the status line.
         form.TlistSelectedTob.Checked = True

@@ -88,18 +88,25 @@ Public Class LookupTests
 
     Public Shared Sub CancelStopsTheLookUp(ByVal form As frmMain)
         ' The user presses 中止 while the progress bar runs; the click is taken at the look-up's
-        ' next DoEvents.
+        ' next DoEvents. The button stays 中止 until the look-up has stopped, and the scan stops
+        ' where it was.
         Dim label As String = ""
+        Dim after As String = ""
         Dim press As EventHandler = Sub()
                                         If Not form.ProgressBar.Visible Then Return
                                         label = form.InputText.Text
                                         Dialogs.Answers.Enqueue(DialogResult.Yes)
-                                        form.BeginInvoke(New Action(AddressOf form.InputText.PerformClick))
+                                        form.BeginInvoke(New Action(Sub()
+                                                                        form.InputText.PerformClick()
+                                                                        after = form.InputText.Text
+                                                                    End Sub))
                                     End Sub
         AddHandler form.ProgressBar.VisibleChanged, press
         Input(form, Text)
         RemoveHandler form.ProgressBar.VisibleChanged, press
         Assert.Equal("中止", label)
+        Assert.Equal("中止", after)
+        Assert.True(form.ProgressBar.Value < Text.Length, "scanned to " & form.ProgressBar.Value)
         Assert.EndsWith("処理を打切ってよろしいでしょうか。 ", Dialogs.Messages.Last())
         Assert.Equal("処理が打ち切られました。    ", form.StatusLabel.Text)
         Assert.Equal("", form.TermList.Text)
@@ -178,6 +185,16 @@ Public Class LookupTests
         Assert.Equal("【runの解説】" & vbLf & "He runs a program. 《リンク》", form.SampleList.Text)
         Press(form, form.SampleList, form.SampleList.Text.IndexOf("《リンク》") + 1, MouseButtons.Left)
         Assert.Equal(3, form.TabControl1.SelectedIndex)
+        ' re-sorted, the link of the note shown still opens; the list text where the note's link
+        ' would sit in the sample window opens nothing
+        form.TabControl1.SelectTab(0)
+        form.アルファベット順.PerformClick()
+        Press(form, form.SampleList, form.SampleList.Text.IndexOf("《リンク》") + 1, MouseButtons.Left)
+        Assert.Equal(3, form.TabControl1.SelectedIndex)
+        form.TabControl1.SelectTab(0)
+        Press(form, form.TermList, form.TermList.Text.IndexOf("《解説》") + 30, MouseButtons.Left)
+        Assert.Equal(0, form.TabControl1.SelectedIndex)
+        form.発生順.PerformClick()
         ' context menu over the source: コピー, 切り取り, 貼り付け
         form.TabControl1.SelectTab(0)
         form.SourceText.Select(Text.IndexOf("valve"), 5)
@@ -190,6 +207,10 @@ Public Class LookupTests
         Assert.StartsWith("the valve.", form.SourceText.Text)
         form.PasteToolStripMenuItem.PerformClick()
         Assert.StartsWith(Text, form.SourceText.Text)
+        ' a shorter list after the note: a click in the emptied sample window finds no link
+        Input(form, "Check the valve.")
+        Press(form, form.SampleList, 0, MouseButtons.Left)
+        Assert.Equal(0, form.TabControl1.SelectedIndex)
     End Sub
 
     Public Shared Sub WebLookUps(ByVal form As frmMain)

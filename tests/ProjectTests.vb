@@ -107,10 +107,18 @@ Public Class ProjectTests
         Dialogs.Files.Enqueue(Path.Combine(Folder, "terms.tob"))
         Click(Panel.Button2)
         Assert.Equal("このTOBはすでにメンバーとしてプロジェクトに登録されています。", Dialogs.Messages.Last())
+        ' locked.tob of a subfolder is no duplicate of the folder's own, nor the other way round.
+        Directory.CreateDirectory(Path.Combine(Folder, "sub"))
+        File.Copy(Path.Combine(Folder, "locked.tob"), Path.Combine(Folder, "sub", "locked.tob"))
+        Dialogs.Files.Enqueue(Path.Combine(Folder, "sub", "locked.tob"))
+        Flection(True, True)
+        Click(Panel.Button2)
         Dialogs.Files.Enqueue(Path.Combine(Folder, "locked.tob"))
         Flection(True, True)
         Click(Panel.Button2)
         Assert.Equal({True, False}, Shown)
+        Dialogs.Answers.Enqueue(DialogResult.Yes)
+        Click(Panel.Button8, 2)
         Assert.Equal(",○,○,locked.tob,【2026/12/02作成】 用語集B", Grid()(2))
         Assert.True(TermViewMainModule.clsTobController.tobOpen(2))
 
@@ -151,6 +159,7 @@ Public Class ProjectTests
         Click(Panel.Button7)
         Assert.Equal(saved, Grid())
         Assert.Equal("プロジェクト：project.prj　　参照されるTOBの数：2", form.StatusLabel.Text.Trim())
+        Assert.False(TermViewMainModule.clsTobController.TransparentMode)
 
         ' 名前を付けて保存 in another folder keeps the members' folder; 上書き保存 then writes the
         ' copy, and the copy opens the same.
