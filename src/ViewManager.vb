@@ -642,6 +642,7 @@ L0:
         Dim currentcursor As Cursor
         Dim ent As TerminologyItem_A
         Dim flection() As String
+        Dim nested As Boolean
         '
         currentcursor = Cursor.Current
         '
@@ -681,7 +682,8 @@ L0:
                 ' Data taking is performing and It need to stop 
                 Cancel = True
                 ' A second click while samples are being read only sets Cancel. The running loop
-                ' sees it after its next DoEvents and stops.
+                ' sees it after its next DoEvents and stops; the button stays the running search's.
+                nested = True
                 Exit Sub
             End If
             ' Cancel is the same flag gPerformListing uses, so it is cleared for this search.
@@ -750,8 +752,10 @@ L0:
             Call gPutMessage(displaymode & "でエラーが発生")
             Exit Sub
         Finally
-            bt.DisplayStyle = ToolStripItemDisplayStyle.Image
-            bt.Text = "用例検索"
+            If Not nested Then
+                bt.DisplayStyle = ToolStripItemDisplayStyle.Image
+                bt.Text = "用例検索"
+            End If
             ' cursor recover
             Cursor.Current = currentcursor
         End Try

@@ -175,6 +175,22 @@ Public Class LookupTests
         Assert.Equal("【unitの用例】" & vbLf & "central processing unit  中央処理装置" & vbLf, form.SampleList.Text)
         form.GetExample1.PerformClick()
         Assert.DoesNotContain("central processing unit", form.SampleList.Text)
+        ' 中止 while the examples are read: the button stays 中止 until the search has stopped
+        Dim after As String = ""
+        Dim stopper As EventHandler = Sub()
+                                          If form.GetExample.Text <> "中止" Then Return
+                                          form.BeginInvoke(New Action(Sub()
+                                                                          form.GetExample.PerformClick()
+                                                                          after = form.GetExample.Text
+                                                                      End Sub))
+                                      End Sub
+        AddHandler form.GetExample.TextChanged, stopper
+        form.RetKey.Text = "valve"
+        form.GetExample1.PerformClick()
+        RemoveHandler form.GetExample.TextChanged, stopper
+        Assert.Equal("中止", after)
+        Assert.Contains(">>> 検索は打ち切りました。", form.SampleList.Text)
+        Assert.Equal("用例検索", form.GetExample.Text)
         ' a click on the inflected "runs" in the source: the list goes to "run", its examples shown
         Press(form, form.SourceText, Text.IndexOf("runs") + 1, MouseButtons.Left)
         Assert.Equal(form.TermList.Text.IndexOf("run  v."), form.TermList.SelectionStart)
