@@ -175,14 +175,12 @@ Public Class LookupTests
         Assert.Equal("【unitの用例】" & vbLf & "central processing unit  中央処理装置" & vbLf, form.SampleList.Text)
         form.GetExample1.PerformClick()
         Assert.DoesNotContain("central processing unit", form.SampleList.Text)
-        ' 中止 while the examples are read: the button stays 中止 until the search has stopped
+        ' 中止 as the search starts: the button stays 中止 until the search has stopped
         Dim after As String = ""
         Dim stopper As EventHandler = Sub()
-                                          If form.GetExample.Text <> "中止" Then Return
-                                          form.BeginInvoke(New Action(Sub()
-                                                                          form.GetExample.PerformClick()
-                                                                          after = form.GetExample.Text
-                                                                      End Sub))
+                                          If form.GetExample.Text <> "中止" OrElse after <> "" Then Return
+                                          form.GetExample.PerformClick()
+                                          after = form.GetExample.Text
                                       End Sub
         AddHandler form.GetExample.TextChanged, stopper
         form.RetKey.Text = "valve"
