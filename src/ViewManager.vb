@@ -242,8 +242,8 @@ L0:
     '
     Public Sub gRestoreProject()
         '
-        Dim out As String = ""
-        Dim test As String = ""
+        Dim savedList As String = ""
+        Dim projectFile As String = ""
         Dim argv() As String
         Dim oldproject(9) As String
         Dim PATH As String
@@ -260,7 +260,7 @@ L0:
             ' Only the first argument decides the mode; the result of cFileExpander is compared
             ' with "prj" and "tob", ignoring case.
             If StrComp(cFileExpander(argv(0)), "prj", vbTextCompare) = 0 Then
-                test = IO.Path.GetFullPath(argv(0))
+                projectFile = IO.Path.GetFullPath(argv(0))
             ElseIf StrComp(cFileExpander(argv(0)), "tob", vbTextCompare) = 0 Then
                 Call clsProjectManager.gDirectInitiation(argv)
                 direct = True        'set Flag
@@ -272,29 +272,29 @@ L0:
             ' 起動時パラメータなし
             '
             Array.Clear(oldproject, 0, 10)
-            out = My.Settings.OldProject
-            If out = "" Then
+            savedList = My.Settings.OldProject
+            If savedList = "" Then
                 PATH = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\xTerminology" & "\TermViewData\"
                 oldproject(0) = PATH & "BaseProject.prj"
             Else
-                ' The saved list is comma-separated. ReDim Preserve fixes it at ten slots:
+                ' The savedList list is comma-separated. ReDim Preserve fixes it at ten slots:
                 ' "a.prj,b.prj" gives two names and eight Nothing slots, and names beyond ten are
                 ' cut off.
-                oldproject = out.Split(","c)
+                oldproject = savedList.Split(","c)
                 ReDim Preserve oldproject(9)
             End If
             ' 確認して直前に使用していたプロジェクト名を返す
             '
-            test = oldproject(0)
+            projectFile = oldproject(0)
             ' Only the most recent project is checked; Dir returns an empty string when the file
             ' is missing.
-            If Dir(test, FileAttribute.Normal) = "" Then
+            If Dir(projectFile, FileAttribute.Normal) = "" Then
                 '
                 ' disp error message and make Flag True
                 '
-                MsgBox("プロジェクトファイル" & test & "が見つかりません。このあと「プロジェクト登録簿」" & _
+                MsgBox("プロジェクトファイル" & projectFile & "が見つかりません。このあと「プロジェクト登録簿」" & _
                     "を開いて新しいプロジェクトを作成するか、既存のプロジェクトファイルを開いてください。")
-                test = ""
+                projectFile = ""
                 ' When the file is missing, Projects keeps its earlier value and no project is
                 ' opened.
                 clsProjectManager.NoProject = True
@@ -307,12 +307,12 @@ L0:
         clsProjectManager.Projects = oldproject
         frmSplashView.LoadingMessage.Text = ""
         '
-        If test <> "" AndAlso Not direct Then
+        If projectFile <> "" AndAlso Not direct Then
             '
             frmSplashView.LoadingMessage.Text = "前回のプロジェクトを復元しています" & ChrW(12288)
             ' A TOB start was already set up by gDirectInitiation, so the previous project is not
             ' reopened.
-            Call clsProjectManager.gOpenProject(test)
+            Call clsProjectManager.gOpenProject(projectFile)
         End If
         '
     End Sub
