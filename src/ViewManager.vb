@@ -473,7 +473,7 @@ L0:
     '
     Public Sub gPerformListing(ByVal shift As Boolean)
 
-        Dim text As String
+        Dim sourceText As String
         Dim interrupt As Boolean
         Dim nested As Boolean
         Dim maxr As Integer
@@ -532,7 +532,7 @@ L0:
             End If
             ' The text must be taken before gClearAllWindows, which also blanks the source box;
             ' with shift True this is the only copy of the previous source.
-            text = ViewSourceControl.Text
+            sourceText = ViewSourceControl.Text
             ' Reset Each window
             Call gClearAllWindows()
             ' Old mark tables are dropped so nothing from the previous text is applied to the new
@@ -540,7 +540,7 @@ L0:
             SourceMarkingTable = Nothing
             'Clear marking Table
             MarkItems = Nothing
-            src.gLoadBuffer(text, TermViewMainModule.clsTermViewOption.CR)
+            src.gLoadBuffer(sourceText, TermViewMainModule.clsTermViewOption.CR)
             frmExcButton.Text = "中止"
             Call gPutMessage("訳語集を検索中")
             '
@@ -550,7 +550,7 @@ L0:
             If clsTobController.TransparentMode Then
                 ' WordList is rebuilt only in transparent mode; otherwise the field keeps its
                 ' previous value.
-                WordList = sMakeWordTable(text)
+                WordList = sMakeWordTable(sourceText)
             End If
             '
             '   Get terms which matched
