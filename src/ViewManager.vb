@@ -1574,7 +1574,7 @@ L0:
 
         Dim i As Integer
         Dim fc As Char
-        Dim itemJplain As Boolean
+        Dim itemAll As Boolean
         Dim itemNothing As Boolean
         Dim editchar As String = "  "
         Dim strLevel As String = ""
@@ -1588,9 +1588,9 @@ L0:
         ' item preselection
         '
         If opt.ItemsIncluded = 0 Then
-            ' ItemsIncluded 0 is the full listing: itemJplain makes every item below appear
+            ' ItemsIncluded 0 is the full listing: itemAll makes every item below appear
             ' whatever the single Listing flags say.
-            itemJplain = True
+            itemAll = True
         Else
             With opt
                 ' With ItemsIncluded not 0 and every Listing flag 0, only the title line is built.
@@ -1702,7 +1702,7 @@ L0:
                     '
                     ' Jword
                     If .OriginalEntry.Jword <> "" Then
-                        If (itemJplain = True) Or opt.ListingJword = 1 Then
+                        If (itemAll = True) Or opt.ListingJword = 1 Then
                             jword = cChangeConcatenation(.OriginalEntry.Jword, "      ".Length)
                             If opt.EditItems = 0 Then
                                 ' In one-line layout every vbCr is removed from the translation.
@@ -1732,7 +1732,7 @@ L0:
 
                     ' Example 
                     If Not .OriginalEntry.Example = "" Then
-                        If itemJplain OrElse opt.ListingExample = 1 Then
+                        If itemAll OrElse opt.ListingExample = 1 Then
                             ' pos is where the example text will start inside catw: the current
                             ' length plus the separator and six spaces.
                             catw = catw & editchar _
@@ -1743,7 +1743,7 @@ L0:
                     End If
                     ' level
                     If Not .OriginalEntry.Level = "" Then
-                        If itemJplain OrElse opt.Listinglevel = 1 Then
+                        If itemAll OrElse opt.Listinglevel = 1 Then
                             ' A numeric level is shown as that many asterisks: "3" gives "***".
                             ' CShort rounds a fraction to the nearest even number, so "2.5" gives
                             ' 2. A non-numeric level is shown as written.
@@ -1758,14 +1758,14 @@ L0:
                         End If
                     End If
                     ' letter
-                    If itemJplain OrElse opt.ListingLetter = 1 Then
+                    If itemAll OrElse opt.ListingLetter = 1 Then
                         If .OriginalEntry.Letter = "1" Then
                             catw = catw & editchar & _
                             "      ◎大小文字を区別"
                         End If
                     End If
                     ' katuyou
-                    If itemJplain OrElse opt.ListingKatuyou = 1 Then
+                    If itemAll OrElse opt.ListingKatuyou = 1 Then
                         If (.OriginalEntry.Flection1 <> "" OrElse _
                             .OriginalEntry.Flection2 <> "" OrElse _
                             .OriginalEntry.Flection3 <> "" OrElse _
@@ -1787,13 +1787,13 @@ L0:
 
                     ' Original
                     If Not .OriginalEntry.Original = "" Then
-                        If itemJplain OrElse opt.ListingOriginal = 1 Then
+                        If itemAll OrElse opt.ListingOriginal = 1 Then
                             catw = catw & editchar & Headsp2 & "【出典】 " & .OriginalEntry.Original & " "
                         End If
                     End If
                     ' class
                     If Not .OriginalEntry.TermClass = "" Then
-                        If itemJplain OrElse opt.ListingClass = 1 Then
+                        If itemAll OrElse opt.ListingClass = 1 Then
                             catw = catw & editchar & Headsp2 & "【分類】 " & .OriginalEntry.TermClass & " "
                         End If
                     End If
