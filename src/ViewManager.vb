@@ -2144,7 +2144,7 @@ L0:
     '''
     Private Function sEditExample(ByRef tbl As TermsListEntry, ByVal opt As TermViewOption, ByVal pos As Integer) As String
 
-        Dim linePos As Integer
+        Dim linkPos As Integer
         Dim i As Integer
         Dim t As String = ""
         Dim c As Integer
@@ -2182,15 +2182,15 @@ L0:
 
         ' Each pass finds the first remaining "http:" from the start. The replacement removes it,
         ' so the loop ends when none are left.
-        While linePos <> -1
+        While linkPos <> -1
             ' search and defined
             '
-            linePos = t.IndexOf("http:", 0)
-            If Not linePos = -1 Then
+            linkPos = t.IndexOf("http:", 0)
+            If Not linkPos = -1 Then
                 '
                 ' link has setting
                 '
-                For i = linePos To t.Length - 1
+                For i = linkPos To t.Length - 1
                     ch = t.Chars(i)
                     If cCharsInURL(ch) = False Then
                         Exit For
@@ -2201,16 +2201,16 @@ L0:
                 ReDim Preserve tbl.ExampleLink(c)
                 ' StartPos is the offset in the text after earlier links were replaced, which is
                 ' the text that ends up in ExampleText.
-                tbl.ExampleLink(c).StartPos = linePos
+                tbl.ExampleLink(c).StartPos = linkPos
                 tbl.ExampleLink(c).tag = di
                 tbl.ExampleLink(c).TagLength = di.Length
                 tbl.ExampleLink(c).MarkColor = Me.MyMarkColor_Example
                 tbl.ExampleLink(c).text = s
                 ' eliminate
-                t = t.Remove(linePos, s.Length)
+                t = t.Remove(linkPos, s.Length)
                 ' The address is swapped for 《リンク》. A 30-character address shrinks to 5, and later
                 ' offsets shift by 25.
-                t = t.Insert(linePos, di)
+                t = t.Insert(linkPos, di)
                 '
                 c = c + 1
                 s = ""
