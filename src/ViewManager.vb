@@ -2243,19 +2243,19 @@ L0:
         Dim tbll() As TermsListEntry = Nothing
         Dim i As Integer
         Dim ei As Integer
-        Dim maki As Integer
-        Dim maku As Integer
+        Dim entrykey As Integer
+        Dim lastkey As Integer
         '
         sSortListTable("I", tbl)
         ' After sorting by SortKey3, entries with the same TOB and Index are adjacent; only the
         ' first of each run is kept.
         For i = 0 To tbl.Length - 1
             ' For example, TOB 2 and Index 45 give 2000045.
-            maki = tbl(i).TOB * 1000000 + tbl(i).Index
-            If maki <> maku Then
+            entrykey = tbl(i).TOB * 1000000 + tbl(i).Index
+            If entrykey <> lastkey Then
                 ReDim Preserve tbll(ei)
                 tbll(ei) = tbl(i)
-                maku = maki
+                lastkey = entrykey
                 ei = ei + 1
 
             End If
