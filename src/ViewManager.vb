@@ -232,9 +232,8 @@ Public Class ViewManager
 ' Resume Next continues with the statement after the failing one, so a failing step is reported
 ' and the rest of construction still runs.
 L0:
-        Dim mtext As String = "ViewManagerの初期化でエラーが発生しました。" & vbCr & _
-        "エラー番号：" & Str(Err.Number) & "   " & Err.Description
-        MsgBox(mtext)
+        MsgBox("ViewManagerの初期化でエラーが発生しました。" & vbCr & _
+        "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         Resume Next
     End Sub
     '
@@ -402,9 +401,8 @@ L0:
     ' Display System Default Message
     '
     Public Sub gResetMessage()
-        Dim msg As String = "プロジェクト：" & clsTobController.CurrentProjectFile & ChrW(12288) & _
-                ChrW(12288) & "参照されるTOBの数：" & clsTobController.nTOB
-        Call clsViewManager.gPutMessage(msg)
+        Call clsViewManager.gPutMessage("プロジェクト：" & clsTobController.CurrentProjectFile & ChrW(12288) & _
+                ChrW(12288) & "参照されるTOBの数：" & clsTobController.nTOB)
 
     End Sub
 
@@ -462,9 +460,8 @@ L0:
         Exit Function
 ' After an error Resume Next continues, so the value set so far is returned.
 L0:
-        Dim mtext As String = "「プログラムの終了」でエラーが発生しました。" & vbCr & _
-        "エラー番号：" & Str(Err.Number) & "   " & Err.Description
-        MsgBox(mtext)
+        MsgBox("「プログラムの終了」でエラーが発生しました。" & vbCr & _
+        "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         Resume Next
 
     End Function
@@ -845,7 +842,6 @@ L0:
     ''  Move current page to designated page
     ''
     Public Sub xgMoveWebPage(ByVal val As Integer)
-        Dim s As String
 
         ' A negative val steps back and anything else steps forward. UriIndex must stay within
         ' Uritbl, and WebPageDirection tells callers which step is possible.
@@ -857,8 +853,7 @@ L0:
         DONTSAVE = True
         '
         '
-        s = Me.Uritbl(Me.UriIndex).AbsoluteUri
-        Me.frmWebBrowser.Navigate(s)
+        Me.frmWebBrowser.Navigate(Me.Uritbl(Me.UriIndex).AbsoluteUri)
         DONTSAVE = False
 
     End Sub
@@ -1306,10 +1301,8 @@ L0:
             mssgText = mssgText & "ここで処理を打切りますか。 "
         End If
         ' The default button is No, so pressing Enter keeps the run going.
-        Dim style As Integer = vbYesNo + vbExclamation + vbDefaultButton2
-        Dim title As String = "処理の取消"
         ' Any answer other than No cancels.
-        If MsgBox(mssgText, style, title) = vbNo Then
+        If MsgBox(mssgText, vbYesNo + vbExclamation + vbDefaultButton2, "処理の取消") = vbNo Then
             Return (False)
         Else
             Return (True)
@@ -1494,10 +1487,9 @@ L0:
         Dim i As Integer
         Dim j As Integer
         Dim nLines As Integer
-        Dim title As String = ""
         ' The list box is emptied first. With no ListTable the list text stays empty and
         ' nDispLines keeps its old value.
-        ViewTermControl.Text = title
+        ViewTermControl.Text = ""
         If Not ListTable Is Nothing Then
 
             ' LineTopPosition is the character offset of an entry's first line in the whole list
@@ -2621,7 +2613,6 @@ L0:
     Private Sub sMark(ByRef rtxt As RichTextBox, ByVal markitem() As MarkElement)
 
         Dim i As Integer
-        Dim z As Integer
 
         ' if marking table is nothing then means no marking
         '
@@ -2635,8 +2626,7 @@ L0:
                     '
                     .SelectionStart = markitem(i).StartPos
                     .SelectionLength = markitem(i).TagLength
-                    z = MyFontSize + markitem(i).MarkFontSizeInc
-                    .SelectionFont = New Font(markitem(i).MarkFont, z, _
+                    .SelectionFont = New Font(markitem(i).MarkFont, MyFontSize + markitem(i).MarkFontSizeInc, _
                         markitem(i).MarkFontStyle)
                     .SelectionLength = 0
 
