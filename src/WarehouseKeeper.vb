@@ -659,7 +659,6 @@ Public Class WarehouseKeeper
         Dim n1 As Integer
         Dim OldItem As xTerminology.TerminologyItem_A
         Dim endstr As String = ""
-        Dim msg As String
 
         gIsDuplicated = False
         If TerminologyItems.Count = 0 Then Exit Function
@@ -999,7 +998,6 @@ Public Class WarehouseKeeper
                                 ByVal ab As Boolean, _
                                 ByVal pr As Boolean _
                              ) As Integer '## 1130
-        Dim StateCount As Integer
         Dim ent As xTerminology.TerminologyItem_A
         Dim NoWordCount, j As Integer
         Dim ErrMsg As String
@@ -1462,7 +1460,7 @@ BigError:
 
     '## 0128
     Private Function sApartElement(ByVal strg As String, ByVal recfmt As Integer) As Array
-        Dim i, t As Integer
+        Dim t As Integer
 
         Dim we(26) As String '## 1026
         Dim eno, slen As Integer
@@ -1849,7 +1847,6 @@ BigError:
         Dim itm, sublabel As String()
         Dim l, ubd As Integer
         Dim dumstring As String
-        Dim step2 As Integer
         ' Label records are no entries: the entry limit of gInsert does not hold for them.
         Dim lim As Integer = m_Limit
         m_Limit = -1
@@ -1873,8 +1870,8 @@ BigError:
     End Sub '########################
 
     Private Function sRestoreLabel(ByVal tbl As ArrayList, ByVal store As Boolean) As Integer
-        Dim dum As xTerminology.TerminologyItem_A, itm As String(), ditm() As String
-        Dim i, resultdum, step2 As Integer
+        Dim dum As xTerminology.TerminologyItem_A, ditm() As String
+        Dim resultdum, step2 As Integer
         dum = New xTerminology.TerminologyItem_A(";;xTerminology", New String() {}) '## 1201
 
         resultdum = tbl.BinarySearch(dum) '## 1207
@@ -1956,7 +1953,7 @@ BigError:
     Private Sub sGenerateLabelRecord(ByRef MyLabel() As String, ByVal fmt As Integer, ByVal lc As Boolean)
         Dim PrecomStr As String                                       '#--0106
         Dim SubLabel() As String
-        Dim u, C As Integer
+        Dim u As Integer
         Dim Sp, Jo As String
         '######################################################################################
 
