@@ -713,7 +713,7 @@ Public Class WarehouseKeeper
                         ) As Integer
         Dim Items As Integer
         Try
-            Items = CType(clsXmlDocument.gReadSourceFile_II(Me, fname, uiGlsProgress), Integer)
+            Items = clsXmlDocument.gReadSourceFile_II(Me, fname, uiGlsProgress)
         Catch
             MsgBox(fname & "は不正な訳語集ファイルです。", , "訳語集ファイル・エラー")
             Return (-1)
@@ -1476,7 +1476,7 @@ BigError:
             sp = vbTab
         End If
 
-        filedat = CType(xtCsvFormatter.gUnpack(strg, sp, """"), String())  '## 1221
+        filedat = xtCsvFormatter.gUnpack(strg, sp, """")  '## 1221
         ReDim Preserve filedat(20) '## 0202
 
         '## 1021  ______*****BEGIN
@@ -2239,7 +2239,7 @@ BigError:
             inputstr = LineInput(fn)
 
             If Left(inputstr, Len(";;xTerminology")) = ";;xTerminology" Then
-                label = CType(xtCsvFormatter.gUnpack(inputstr, divstr, """"), String())
+                label = xtCsvFormatter.gUnpack(inputstr, divstr, """")
                 ud = Split(label(0), "/")
                 If m1 = 0 Then
                     ReDim m_XmlComment(0) '## 1221
