@@ -470,7 +470,7 @@ Public Class WarehouseKeeper
     Public Function gAdd(ByVal entry As xTerminology.TerminologyItem_A) As Integer
         If (m_Limit >= 0) AndAlso (TerminologyItems.Count >= m_Limit) Then  '## 0201
             MsgBox("この訳語集ファイルには訳語倉庫に保管できる最大数(" & _
-                m_Limit & "個)以上の訳語エントリが含まれています。" & Chr(13) & Chr(13) & _
+                m_Limit & "個)以上の訳語エントリが含まれています。" & vbCr & vbCr & _
                 "この訳語倉庫には先頭の" & m_Limit & "個の訳語エントリが読み込まれます。")  '## 0207
             Return (-1)
         End If
@@ -879,7 +879,7 @@ Public Class WarehouseKeeper
         'ENTRY = [Number of Data in WareHouse.]
 
         subwd = cCutOut(wd, "-")     '## 0119
-        subwd = cCutOut(subwd, Chr(34))      '## 0704
+        subwd = cCutOut(subwd, ControlChars.Quote)      '## 0704
         t = gSearchStart(subwd, 0, endstr)
         ' *-*Computing Length of seeked word and Incremental
         If (subwd.Length > 1) AndAlso ( _
@@ -896,7 +896,7 @@ Public Class WarehouseKeeper
             Else       '## 0618
                 For i = 0 To sSrchWords(seekeditem, StItem) - 1
                     subwd = cCutOut(StItem(i), "-")     '## 0119
-                    subwd = cCutOut(subwd, Chr(34))      '## 0704
+                    subwd = cCutOut(subwd, ControlChars.Quote)      '## 0704
                     size = subwd.Length
                     str = (src.gGetString(src.StartPos, size, cr, l, "-")) ' 0113
                     If (seekeditem.Letter = "1") Then
@@ -1050,7 +1050,7 @@ Public Class WarehouseKeeper
                     & "クセスしようとしています。"
             Else
                 ErrMsg = "TOBの作成で予期しないエラーが発生しました。" _
-                    & Chr(13) & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
+                    & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
             End If
             MsgBox(ErrMsg)
             Return (-1)
@@ -1132,7 +1132,7 @@ Public Class WarehouseKeeper
 
         Catch
             MsgBox("不正な訳語集ファイルを入力しようとしています。" _
-                & Chr(13) & Chr(13) & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
+                & vbCr & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         Finally
             FS.Close() '## 0407
         End Try
@@ -1177,7 +1177,7 @@ BigError:
                 & "クセスしようとしています。"
         Else
             ErrMsg = "名前を付けて保存で予期しないエラーが発生しました。" _
-                & Chr(13) & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
+                & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
         End If
         MsgBox(ErrMsg)
 
@@ -1294,7 +1294,7 @@ BigError:
 
         If TerminologyItems.Count = 0 Then Exit Sub '## 1212
 
-        str2 = cCutOut(str2, Chr(34))  '0702
+        str2 = cCutOut(str2, ControlChars.Quote)  '0702
         eword = str2 '0704
         item = gSearchStart(eword, 1, "")
         ew = str2      '## 0209
@@ -1881,7 +1881,7 @@ BigError:
         End If
 
         Do While (resultdum >= 0)
-            ditm = xtCsvFormatter.gUnpack(tbl.Item(resultdum).jword, vbTab, Chr(34))        '## 1201
+            ditm = xtCsvFormatter.gUnpack(tbl.Item(resultdum).jword, vbTab, ControlChars.Quote)        '## 1201
             If store Then
                 Select Case CStr(tbl.Item(resultdum).part) '## 1201
                     Case "<訳語集名>" '## 1207
@@ -1974,7 +1974,7 @@ BigError:
             Sp = ","
             MyLabel(u) = ";;xTerminology/CSV/" & PrecomStr
         End If
-        Jo = Chr(34)
+        Jo = ControlChars.Quote
 
         'Update Date.
         '                    **********************
@@ -2092,7 +2092,7 @@ BigError:
         llen = ins.Length    '1019
         For slen = 0 To llen - 1
             ch = ins.Chars(slen)
-            If ch = Chr(10) OrElse ch = Chr(13) Then
+            If ch = ControlChars.Lf OrElse ch = ControlChars.Cr Then
                 ch = " "
             End If
             result = result & ch
@@ -2270,7 +2270,7 @@ BigError:
                             '### Do you continouse to READ?
                             Dim dkstr As String = "指定された訳語集ファイルに含まれる訳語エントリの形" _
                                 & "式（" & m_TwhType & "）はこのプログラムではサポートされていないため、情" _
-                                & "報が失われる可能性があります。" & Chr(13) _
+                                & "報が失われる可能性があります。" & vbCr _
                                 & "読み込みを継続しますか。"
                             Dim dt As String = "訳語エントリの形式"
                             Dim dom As MsgBoxStyle = CType(MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2, MsgBoxStyle)
