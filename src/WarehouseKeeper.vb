@@ -655,25 +655,25 @@ Public Class WarehouseKeeper
     End Function
 
     Public Function gIsDuplicated(ByRef checkitem As Integer, ByVal ent As xTerminology.TerminologyItem_A, Optional ByRef ewd As Object = Nothing) As Boolean  '## 1212
-        Dim n2, i As Integer
-        Dim n1 As Integer
+        Dim start, i As Integer
+        Dim result As Integer
         Dim OldItem As xTerminology.TerminologyItem_A
         Dim endstr As String = ""
 
         gIsDuplicated = False
         If TerminologyItems.Count = 0 Then Exit Function
 
-        n2 = gSearchStart(ent.Eword, 0, endstr)
+        start = gSearchStart(ent.Eword, 0, endstr)
         DupEntry = Nothing
         m_DupIndex = -1         '## 1229
 
         '1212      ********BEGIN
-        For i = n2 To TerminologyItems.Count - 1
+        For i = start To TerminologyItems.Count - 1
             OldItem = CType(TerminologyItems.Item(i), xTerminology.TerminologyItem_A)   '## 1201
             If Not OldItem Is Nothing Then '## 1221
-                n1 = StrComp(ent.Eword, OldItem.Eword, vbTextCompare)    '## 0207
-                If n1 = -1 Then Exit For '## 0220
-                If Not IsNothing(ewd) AndAlso n1 = 0 Then
+                result = StrComp(ent.Eword, OldItem.Eword, vbTextCompare)    '## 0207
+                If result = -1 Then Exit For '## 0220
+                If Not IsNothing(ewd) AndAlso result = 0 Then
                     DupEntry = OldItem
                     m_DupIndex = i
                     gIsDuplicated = True
@@ -1105,12 +1105,12 @@ Public Class WarehouseKeeper
 
         Try '1215
             If op Then '1217 +if op Then
-                Dim TermArray1 As ArrayList = CType(bf.Deserialize(FS), ArrayList)
-                If sRestoreLabel(TermArray1, True) = -1 Then Exit Function
+                Dim LoadedItems As ArrayList = CType(bf.Deserialize(FS), ArrayList)
+                If sRestoreLabel(LoadedItems, True) = -1 Then Exit Function
                 TerminologyItems.Clear() '## 1212
 
                 '## 1127  **********BEGIN
-                TerminologyItems = TermArray1 '## 1220
+                TerminologyItems = LoadedItems '## 1220
                 gCreateEntryIndex(False)
                 '-------------------------
 
@@ -1119,15 +1119,15 @@ Public Class WarehouseKeeper
                 m_Change = False
                 n = TerminologyItems.Count
             Else
-                Dim TermArray2 As New ArrayList(10000) '## 0704
+                Dim AddedItems As New ArrayList(10000) '## 0704
 
-                TermArray2 = CType(bf.Deserialize(FS), ArrayList) '## 1220
-                If sRestoreLabel(TermArray2, False) = -1 Then Exit Function
-                n = TermArray2.Count
-                TerminologyItems.AddRange(TermArray2)
+                AddedItems = CType(bf.Deserialize(FS), ArrayList) '## 1220
+                If sRestoreLabel(AddedItems, False) = -1 Then Exit Function
+                n = AddedItems.Count
+                TerminologyItems.AddRange(AddedItems)
                 gCreateEntryIndex(True)
                 m_Change = True
-                TermArray2 = Nothing
+                AddedItems = Nothing
             End If
 
         Catch
@@ -1289,15 +1289,15 @@ BigError:
         Dim item As Integer
         Dim i, len As Integer
         Dim result As Integer
-        Dim str2 As String = wd
+        Dim word As String = wd
         Dim eword, ew As String
 
         If TerminologyItems.Count = 0 Then Exit Sub '## 1212
 
-        str2 = cCutOut(str2, ControlChars.Quote)  '0702
-        eword = str2 '0704
+        word = cCutOut(word, ControlChars.Quote)  '0702
+        eword = word '0704
         item = gSearchStart(eword, 1, "")
-        ew = str2      '## 0209
+        ew = word      '## 0209
         len = ew.Length
 
         For i = item To TerminologyItems.Count - 2 '## 1212
@@ -1841,18 +1841,18 @@ BigError:
 
     'Create LabelRecord for ALL FORMS of XTerm."                           '## 1221
     Private Sub sSaveLabel(ByVal lc As Boolean)     '1020                                   #--0106
-        Dim dum() As String = Nothing
-        sGenerateLabelRecord(dum, 0, lc)                                   '#--0106
+        Dim labels() As String = Nothing
+        sGenerateLabelRecord(labels, 0, lc)                                   '#--0106
 
         Dim itm, sublabel As String()
         Dim l, ubd As Integer
-        Dim dumstring As String
+        Dim labelRecord As String
         ' Label records are no entries: the entry limit of gInsert does not hold for them.
         Dim lim As Integer = m_Limit
         m_Limit = -1
 
-        For Each dumstring In dum                                                 '#--0106
-            itm = Split(dumstring, vbTab)
+        For Each labelRecord In labels                                                 '#--0106
+            itm = Split(labelRecord, vbTab)
             sublabel = Split(itm(0), "/")
             ubd = UBound(sublabel)
             For l = 1 To itm.Length - 1
@@ -1860,30 +1860,30 @@ BigError:
                 sublabel(ubd + l) = itm(l)
 
             Next l
-            Dim p2 As New xTerminology.TerminologyItem_A(0, sublabel)                                      '1129,0608
+            Dim labelEntry As New xTerminology.TerminologyItem_A(0, sublabel)                                      '1129,0608
 
-            gInsert(p2, False) '1203
+            gInsert(labelEntry, False) '1203
 
-        Next dumstring
+        Next labelRecord
         m_Limit = lim
 
     End Sub '########################
 
     Private Function sRestoreLabel(ByVal tbl As ArrayList, ByVal store As Boolean) As Integer
-        Dim dum As xTerminology.TerminologyItem_A, ditm() As String
-        Dim resultdum, step2 As Integer
-        dum = New xTerminology.TerminologyItem_A(";;xTerminology", New String() {}) '## 1201
+        Dim labelKey As xTerminology.TerminologyItem_A, ditm() As String
+        Dim labelIndex, unknown As Integer
+        labelKey = New xTerminology.TerminologyItem_A(";;xTerminology", New String() {}) '## 1201
 
-        resultdum = tbl.BinarySearch(dum) '## 1207
-        If resultdum < 0 Then
+        labelIndex = tbl.BinarySearch(labelKey) '## 1207
+        If labelIndex < 0 Then
             MsgBox("このファイルはxTerminology標準訳語集ではありません。")
             Return (-1) '## 0129
         End If
 
-        Do While (resultdum >= 0)
-            ditm = xtCsvFormatter.gUnpack(tbl.Item(resultdum).jword, vbTab, ControlChars.Quote)        '## 1201
+        Do While (labelIndex >= 0)
+            ditm = xtCsvFormatter.gUnpack(tbl.Item(labelIndex).jword, vbTab, ControlChars.Quote)        '## 1201
             If store Then
-                Select Case CStr(tbl.Item(resultdum).part) '## 1201
+                Select Case CStr(tbl.Item(labelIndex).part) '## 1201
                     Case "<訳語集名>" '## 1207
                         m_GlossaryName = ditm(0)
                     Case "<文書名>" '## 1207
@@ -1904,18 +1904,18 @@ BigError:
                         m_FileUpdated = ditm(0)
                     Case "TWH" '## 0217
                         m_TwhVersion = ditm(0)
-                        m_TwhType = tbl.Item(resultdum).Abbreviation '## 1201
+                        m_TwhType = tbl.Item(labelIndex).Abbreviation '## 1201
                     Case Else
-                        step2 += 1          '## 0119
+                        unknown += 1          '## 0119
 
                 End Select
             End If
-            tbl.RemoveAt(resultdum)          '## 1203
-            resultdum = tbl.BinarySearch(dum) '## 1207  '## 0206
+            tbl.RemoveAt(labelIndex)          '## 1203
+            labelIndex = tbl.BinarySearch(labelKey) '## 1207  '## 0206
         Loop                                '## 0301
 
-        If step2 > 0 Then
-            MsgBox(step2 & "個の未知のラベル項目がありました。") '## 1023
+        If unknown > 0 Then
+            MsgBox(unknown & "個の未知のラベル項目がありました。") '## 1023
         End If
 
         If InStr(1, "a", m_TwhType, CompareMethod.Binary) <= 0 Then '## 1127
@@ -1929,14 +1929,14 @@ BigError:
     End Function
 
     Private Sub sRemoveLabelEnt()
-        Dim dum As xTerminology.TerminologyItem_A, dumdum As Integer
-        dum = New xTerminology.TerminologyItem_A(";;xTerminology", New String() {})
+        Dim labelKey As xTerminology.TerminologyItem_A, labelIndex As Integer
+        labelKey = New xTerminology.TerminologyItem_A(";;xTerminology", New String() {})
 
-        dumdum = TerminologyItems.BinarySearch(dum) '1203        '#Release All Lable-Entries from Array
-        Do Until (dumdum < 0)
-            TerminologyItems.RemoveAt(dumdum)
+        labelIndex = TerminologyItems.BinarySearch(labelKey) '1203        '#Release All Lable-Entries from Array
+        Do Until (labelIndex < 0)
+            TerminologyItems.RemoveAt(labelIndex)
 
-            dumdum = TerminologyItems.BinarySearch(dum)
+            labelIndex = TerminologyItems.BinarySearch(labelKey)
 
         Loop
 
@@ -2103,46 +2103,46 @@ BigError:
     End Function
 
     Private Sub sConvertFormatA(ByRef NewGlossaryEntry As xTerminology.TerminologyItem_A) '## 1219
-        Dim x1 As String = NewGlossaryEntry.Letter
-        Dim x2 As String = NewGlossaryEntry.Flection1
-        Dim x3 As String = NewGlossaryEntry.Flection2
-        Dim x4 As String = NewGlossaryEntry.Flection3
-        Dim x5 As String = NewGlossaryEntry.Flection4
-        Dim x6 As String = NewGlossaryEntry.Original
-        Dim x7 As String = NewGlossaryEntry.TermClass
-        Dim x8 As String = NewGlossaryEntry.Example
-        Dim x9 As String = NewGlossaryEntry.Level
-        Dim x10 As String = NewGlossaryEntry.Pattern
-        Dim x11 As String = NewGlossaryEntry.Priority
-        Dim x12 As String = NewGlossaryEntry.AnotherForm
-        Dim x13 As String = NewGlossaryEntry.Particle1
-        Dim x14 As String = NewGlossaryEntry.Particle2
-        Dim x15 As String = NewGlossaryEntry.Meaning1
-        Dim x16 As String = NewGlossaryEntry.Meaning2
-        Dim x17 As String = NewGlossaryEntry.Meaning3
-        Dim x18 As String = NewGlossaryEntry.Stat1
-        Dim x19 As String = NewGlossaryEntry.Stat2
-        Dim x20 As String = NewGlossaryEntry.Stat3
-        Dim x21 As String = NewGlossaryEntry.Stat4
-        Dim x22 As String = NewGlossaryEntry.Stat5
+        Dim oldLetter As String = NewGlossaryEntry.Letter
+        Dim oldFlection1 As String = NewGlossaryEntry.Flection1
+        Dim oldFlection2 As String = NewGlossaryEntry.Flection2
+        Dim oldFlection3 As String = NewGlossaryEntry.Flection3
+        Dim oldFlection4 As String = NewGlossaryEntry.Flection4
+        Dim oldOriginal As String = NewGlossaryEntry.Original
+        Dim oldTermClass As String = NewGlossaryEntry.TermClass
+        Dim oldExample As String = NewGlossaryEntry.Example
+        Dim oldLevel As String = NewGlossaryEntry.Level
+        Dim oldPattern As String = NewGlossaryEntry.Pattern
+        Dim oldPriority As String = NewGlossaryEntry.Priority
+        Dim oldAnotherForm As String = NewGlossaryEntry.AnotherForm
+        Dim oldParticle1 As String = NewGlossaryEntry.Particle1
+        Dim oldParticle2 As String = NewGlossaryEntry.Particle2
+        Dim oldMeaning1 As String = NewGlossaryEntry.Meaning1
+        Dim oldMeaning2 As String = NewGlossaryEntry.Meaning2
+        Dim oldMeaning3 As String = NewGlossaryEntry.Meaning3
+        Dim oldStat1 As String = NewGlossaryEntry.Stat1
+        Dim oldStat2 As String = NewGlossaryEntry.Stat2
+        Dim oldStat3 As String = NewGlossaryEntry.Stat3
+        Dim oldStat4 As String = NewGlossaryEntry.Stat4
+        Dim oldStat5 As String = NewGlossaryEntry.Stat5
 
-        NewGlossaryEntry.Flection1 = x1  '#1Slide Flection words to Right.
-        NewGlossaryEntry.Flection2 = x2  '#1Slide Flection words to Right.
-        NewGlossaryEntry.Flection3 = x3  '#1Slide Flection words to Right.
-        NewGlossaryEntry.Flection4 = x4  '#1Slide Flection words to Right.
-        NewGlossaryEntry.Particle1 = x5  '#1Slide Flection words to Right.
-        NewGlossaryEntry.Level = x6
-        NewGlossaryEntry.AnotherForm = x7
-        NewGlossaryEntry.Stat1 = x8
-        NewGlossaryEntry.Stat2 = x9
-        NewGlossaryEntry.Stat3 = x10
-        NewGlossaryEntry.Stat4 = x11    '0321
-        NewGlossaryEntry.Stat5 = x12    '0321
+        NewGlossaryEntry.Flection1 = oldLetter  '#1Slide Flection words to Right.
+        NewGlossaryEntry.Flection2 = oldFlection1  '#1Slide Flection words to Right.
+        NewGlossaryEntry.Flection3 = oldFlection2  '#1Slide Flection words to Right.
+        NewGlossaryEntry.Flection4 = oldFlection3  '#1Slide Flection words to Right.
+        NewGlossaryEntry.Particle1 = oldFlection4  '#1Slide Flection words to Right.
+        NewGlossaryEntry.Level = oldOriginal
+        NewGlossaryEntry.AnotherForm = oldTermClass
+        NewGlossaryEntry.Stat1 = oldExample
+        NewGlossaryEntry.Stat2 = oldLevel
+        NewGlossaryEntry.Stat3 = oldPattern
+        NewGlossaryEntry.Stat4 = oldPriority    '0321
+        NewGlossaryEntry.Stat5 = oldAnotherForm    '0321
 
-        NewGlossaryEntry.Letter = x13
-        NewGlossaryEntry.Original = x14
-        NewGlossaryEntry.TermClass = x15
-        NewGlossaryEntry.Example = x16
+        NewGlossaryEntry.Letter = oldParticle1
+        NewGlossaryEntry.Original = oldParticle2
+        NewGlossaryEntry.TermClass = oldMeaning1
+        NewGlossaryEntry.Example = oldMeaning2
 
         '#3Regarding to Particle Editing.
         Select Case NewGlossaryEntry.part
@@ -2205,7 +2205,7 @@ BigError:
     End Function
 
     Private Function sReadLabel(ByVal recfmt As Integer, ByVal hd As Boolean) As Integer
-        Dim m1 As Integer
+        Dim labelCount As Integer
         Dim label() As String, divstr As String
         Dim unknown As Integer
 
@@ -2234,21 +2234,21 @@ BigError:
         '## 1218  **********BEGIN
 
         FileOpen(fn, m_TxtFilePath, OpenMode.Input)
-        m1 = 0
+        labelCount = 0
         Do Until EOF(fn)
             inputstr = LineInput(fn)
 
             If Left(inputstr, Len(";;xTerminology")) = ";;xTerminology" Then
                 label = xtCsvFormatter.gUnpack(inputstr, divstr, """")
                 ud = Split(label(0), "/")
-                If m1 = 0 Then
+                If labelCount = 0 Then
                     ReDim m_XmlComment(0) '## 1221
                     m_XmlComment(0) = inputstr '## 1219
                 End If
             ElseIf recfmt = 7 And Left(inputstr, Len(";;LVEJ")) = ";;LVEJ" Then
                 ReDim m_XmlComment(0)
                 m_XmlComment(0) = inputstr
-                m1 = 1
+                labelCount = 1
                 Exit Do                                    '## 0117
             Else
                 Exit Do
@@ -2310,14 +2310,14 @@ BigError:
                     End Select
                 End If
             End If
-            m1 += 1
+            labelCount += 1
         Loop
         If unknown > 0 Then '## 1023
             MsgBox("未知のラベル項目がありました。") '1022
         End If
         FileClose(fn)
         '## 0103  **********END
-        Return m1
+        Return labelCount
 
     End Function
 
