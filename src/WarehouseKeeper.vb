@@ -2057,8 +2057,7 @@ BigError:
     '## 0224 +
     Private Sub sGenNoun(ByRef ent As xTerminology.TerminologyItem_A) '## 1201
         ent.part = "NOUN"
-        Dim PreFlection As String = cAppend_S(ent.Eword, ent.part)
-        ent.Flection1 = PreFlection
+        ent.Flection1 = cAppend_S(ent.Eword, ent.part)
         ent.Flection2 = ""
         ent.Flection3 = ""
         ent.Flection4 = ""
