@@ -34,13 +34,13 @@ Public Class frmTermWarehouse
 		Exit Sub
 		
 RTSError: 
-		Dim LmsgtxtA_Imports As String
+		Dim LmsgtxtA As String
 		If Err.Number = 7 Then
-			LmsgtxtA_Imports = "メモリ不足のためこれ以上訳語倉庫は開けません。"
+			LmsgtxtA = "メモリ不足のためこれ以上訳語倉庫は開けません。"
 		Else 
-			LmsgtxtA_Imports = "訳語倉庫のForm_Initializeで予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
+			LmsgtxtA = "訳語倉庫のForm_Initializeで予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
 		End If 
-		MsgBox(LmsgtxtA_Imports)
+		MsgBox(LmsgtxtA)
 	End Sub
 	
     Private Sub Command3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Command3.Click
@@ -81,54 +81,54 @@ RTSError:
 
         On Error GoTo RTSError
 
-        Dim LmsgtxtA_Imports As String = ""
+        Dim LmsgtxtA As String = ""
 
-        Dim LlightC_Imports As System.Drawing.Color
-        Dim LmaxNt_Imports As Integer
+        Dim LlightC As System.Drawing.Color
+        Dim LmaxNt As Integer
 
         Me.Text = Me.WarehouseKeeper.GlossaryNameDisplay
         GlossaryWindow.Refresh()
         ' Option Strict is off, so the division is done in floating point and rounded to Integer.
         ' For example, a Max of 1000 gives 800 and a Max of 15 gives 12.
-        LmaxNt_Imports = WarehouseKeeper.Max * 8 / 10
+        LmaxNt = WarehouseKeeper.Max * 8 / 10
         If WarehouseKeeper.twhStatus = 1 Then
             TwhActive.Checked = True
             ' A Max of 0 or -1 (no limit) never counts as full, nor as nearly full.
             If WarehouseKeeper.Max > 0 AndAlso WarehouseKeeper.nEntry >= WarehouseKeeper.Max Then
-                LmsgtxtA_Imports = "警告!! 倉庫が満杯になりました。必要であれば訳語集ファイルに書き出した後、倉庫を空にしてください。"
+                LmsgtxtA = "警告!! 倉庫が満杯になりました。必要であれば訳語集ファイルに書き出した後、倉庫を空にしてください。"
                 ' TwhFull lets the full-store message box show only once. It is reset only after a
                 ' successful write.
                 If Not TwhFull Then
-                    MsgBox(LmsgtxtA_Imports, MsgBoxStyle.ApplicationModal, "倉庫が満杯!")
+                    MsgBox(LmsgtxtA, MsgBoxStyle.ApplicationModal, "倉庫が満杯!")
                 End If
                 TwhFull = True
-                LlightC_Imports = System.Drawing.Color.DarkRed
-            ElseIf WarehouseKeeper.Max > 0 AndAlso WarehouseKeeper.nEntry >= LmaxNt_Imports Then 
-                LlightC_Imports = System.Drawing.Color.Yellow
-                LmsgtxtA_Imports = "警告!! 倉庫がもうすぐ満杯になります。"
+                LlightC = System.Drawing.Color.DarkRed
+            ElseIf WarehouseKeeper.Max > 0 AndAlso WarehouseKeeper.nEntry >= LmaxNt Then 
+                LlightC = System.Drawing.Color.Yellow
+                LmsgtxtA = "警告!! 倉庫がもうすぐ満杯になります。"
             Else 
-                LlightC_Imports = System.Drawing.Color.GreenYellow
-                LmsgtxtA_Imports = ""
+                LlightC = System.Drawing.Color.GreenYellow
+                LmsgtxtA = ""
             End If 
         Else 
             TwhStop.Checked = True
-            LlightC_Imports = Color.Gray
+            LlightC = Color.Gray
         End If 
         nEntries.Text = CStr(WarehouseKeeper.nEntry)
-        clsViewManager.gLightIndicator(LlightC_Imports)
+        clsViewManager.gLightIndicator(LlightC)
 
         Exit Sub
 
 RTSError:
-        LmsgtxtA_Imports = "訳語倉庫のgRefreshで予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
-        MsgBox(LmsgtxtA_Imports)
+        LmsgtxtA = "訳語倉庫のgRefreshで予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description
+        MsgBox(LmsgtxtA)
     End Sub
 
     Private Sub frmTermWarehouse_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
         ' CShort(True) is -1 and turns back into True, so a cancel already set by another handler
         ' is kept.
-        Dim WCancel_Imports As Short = CShort(e.Cancel)
+        Dim WCancel As Short = CShort(e.Cancel)
 
         On Error GoTo RTSError
 
@@ -136,10 +136,10 @@ RTSError:
         ' instead, as with the close button, so the form and its keeper stay alive.
         If Not CBool(clsTobController.ApEnd) Then
             clsViewManager.gDisplayWarehouse()
-            WCancel_Imports = True
+            WCancel = True
         End If
 
-        e.Cancel = WCancel_Imports
+        e.Cancel = WCancel
 
         Exit Sub
 
@@ -150,13 +150,13 @@ RTSError:
 
 	Private Sub GlossaryWindow_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GlossaryWindow.SelectedIndexChanged
 		
-		Dim TempPointer_Imports As xTerminology.TerminologyItem_A
+		Dim TempPointer As xTerminology.TerminologyItem_A
 		
 		Try 
 			
 			MyListIdx = GlossaryWindow.SelectedIndex
-			TempPointer_Imports = WarehouseKeeper.gReffByIndex(MyListIdx, 0)
-			EntryContent.Text = xTerminology.xtCommonSubroutine.cEditListEntryFull(TempPointer_Imports)
+			TempPointer = WarehouseKeeper.gReffByIndex(MyListIdx, 0)
+			EntryContent.Text = xTerminology.xtCommonSubroutine.cEditListEntryFull(TempPointer)
 			GlossaryWindow.Focus()
 			
 		Catch E_Handler As System.Exception
@@ -170,17 +170,17 @@ RTSError:
 		Try 
 			
 			
-			Dim Lbuttons_Imports As Short
-			Dim Lanswer_Imports As MsgBoxResult
-			Dim LmsgtxtA_Imports As String
+			Dim Lbuttons As Short
+			Dim Lanswer As MsgBoxResult
+			Dim LmsgtxtA As String
 			
-			LmsgtxtA_Imports = "現在保管しているすべての訳語エントリを削除します。よろしいですか。"
+			LmsgtxtA = "現在保管しているすべての訳語エントリを削除します。よろしいですか。"
 			' DefaultButton2 makes No the default, so pressing Enter does not delete.
-			Lbuttons_Imports = MsgBoxStyle.ApplicationModal + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo
+			Lbuttons = MsgBoxStyle.ApplicationModal + MsgBoxStyle.DefaultButton2 + MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo
 			
-			Lanswer_Imports = MsgBox(LmsgtxtA_Imports, CType(Lbuttons_Imports, MsgBoxStyle), "削除の確認")
+			Lanswer = MsgBox(LmsgtxtA, CType(Lbuttons, MsgBoxStyle), "削除の確認")
 			
-			If Lanswer_Imports = MsgBoxResult.No Then Exit Sub
+			If Lanswer = MsgBoxResult.No Then Exit Sub
 			
 			' The list and the detail text are emptied before the store. gRefresh then updates the
 			' count and the light.
@@ -197,7 +197,7 @@ RTSError:
 	
     Private Sub WriteButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteButton.Click
 
-        Dim filename_Imports As String
+        Dim filename As String
 
         Try
 
@@ -215,13 +215,13 @@ RTSError:
             SaveFileDialog1.RestoreDirectory = True
 
             If SaveFileDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
-            filename_Imports = Me.SaveFileDialog1.FileName
+            filename = Me.SaveFileDialog1.FileName
 
             ' Only a file that already exists is checked. One with any of these attributes is
             ' refused before writing.
-            If FileSystem.Dir(filename_Imports, FileAttribute.Hidden Or FileAttribute.System) <> "" Then
-                If FileSystem.GetAttr(filename_Imports) And (FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Directory) Then
-                    MsgBox("ファイル： " & filename_Imports & vbLf & vbLf & "このファイルには書き込むことができません。")
+            If FileSystem.Dir(filename, FileAttribute.Hidden Or FileAttribute.System) <> "" Then
+                If FileSystem.GetAttr(filename) And (FileAttribute.ReadOnly Or FileAttribute.Hidden Or FileAttribute.System Or FileAttribute.Directory) Then
+                    MsgBox("ファイル： " & filename & vbLf & vbLf & "このファイルには書き込むことができません。")
                     Exit Sub
                 End If
             End If
@@ -230,7 +230,7 @@ RTSError:
             ' the write starts.
             System.Windows.Forms.Application.DoEvents()
 
-            WarehouseKeeper.gWriteXmlSource(filename_Imports, True)
+            WarehouseKeeper.gWriteXmlSource(filename, True)
             ' An exception skips this line, so the full warning stays suppressed only after a
             ' write that succeeded.
             TwhFull = False
