@@ -150,13 +150,10 @@ RTSError:
 
 	Private Sub GlossaryWindow_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GlossaryWindow.SelectedIndexChanged
 		
-		Dim TempPointer As xTerminology.TerminologyItem_A
-		
 		Try 
 			
 			MyListIdx = GlossaryWindow.SelectedIndex
-			TempPointer = WarehouseKeeper.gReffByIndex(MyListIdx, 0)
-			EntryContent.Text = xTerminology.xtCommonSubroutine.cEditListEntryFull(TempPointer)
+			EntryContent.Text = xTerminology.xtCommonSubroutine.cEditListEntryFull(WarehouseKeeper.gReffByIndex(MyListIdx, 0))
 			GlossaryWindow.Focus()
 			
 		Catch E_Handler As System.Exception
