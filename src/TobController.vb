@@ -866,7 +866,6 @@ Public Class TobController
         Dim n As Integer
         Dim list As Integer
         Dim capital As String
-        Dim SharedPos As Integer
         Dim EntrNum As Integer
 
         '----Capital名の取得
@@ -997,7 +996,6 @@ Public Class TobController
         Dim n As Integer
         Dim list As Integer
         Dim capital As String
-        Dim SharedPos As Integer
         Dim EntrNum As Integer
 
         '----Capital名の取得
@@ -1699,12 +1697,8 @@ Public Class TobController
     ''' </summary>
     Public Function gSeekTwh(ByVal idx As Integer, ByVal key As String, ByVal tob As Integer, ByVal item As String, ByVal method As String, ByVal bt As System.Windows.Forms.Button, ByVal pbar As System.Windows.Forms.ToolStripProgressBar) As Integer
         Dim rx As Integer
-        Dim t As Integer
         Dim r As Integer
-        Dim n As Integer
         Dim total As Integer = 0
-        Dim u As Integer = 0
-        Dim m As Integer = 0
 
         Dim entryA As xTerminology.TerminologyItem_A
 
@@ -1838,7 +1832,6 @@ Public Class TobController
     ''' </summary>
     Private Function sMatchSeekKeys(ByVal ent As xTerminology.TerminologyItem_A, ByVal key As String, ByVal item As String, ByVal method As String) As Boolean
         Dim sv() As String = New String(0) {}
-        Dim n As Integer
         Dim sw As Boolean
         Dim cmp As Integer
 
