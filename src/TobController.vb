@@ -772,13 +772,13 @@ Public Class TobController
         Dim n As Integer
         Dim g As Integer
         Dim entrykey As String = ""
-        Dim idvs1 As xTerminology.AbbreviationListEntry
-        Dim idvs2 As xTerminology.AbbreviationListEntry
+        Dim listEntry As xTerminology.AbbreviationListEntry
+        Dim groupFirst As xTerminology.AbbreviationListEntry
         Dim top As Integer
         Dim bot As Integer
         Dim EntryA As xTerminology.TerminologyItem_A
         Dim RangeA As xTerminology.xtDefinition.Range
-        Dim backup As Integer
+        Dim nAdded As Integer
         Dim LastKey As String = ""
         Dim LastAbb As String = ""
         Dim EntryIndex As Integer
@@ -802,8 +802,8 @@ Public Class TobController
                     ' Chr(0) stands for an abbreviation starting with a symbol or digit.
                     If StrComp(Left(EntryA.Abbreviation, 1), capital, CompareMethod.Text) = 0 OrElse (capital = Chr(0) AndAlso Not UCase(EntryA.Abbreviation) Like "[A-Z]*") Then
                         entrykey = EntryA.Abbreviation & " " & EntryA.Eword
-                        idvs1 = New xTerminology.AbbreviationListEntry(entrykey, tob(n), 0, EntryA)
-                        ItemList.Add(idvs1)
+                        listEntry = New xTerminology.AbbreviationListEntry(entrykey, tob(n), 0, EntryA)
+                        ItemList.Add(listEntry)
                     End If
                 End If
             Next
@@ -815,39 +815,39 @@ Public Class TobController
 
         g = 1
         For m = 0 To ItemList.Count - 1
-            idvs1 = CType(ItemList(m), xTerminology.AbbreviationListEntry)
-            If idvs1.entrykey <> LastKey Then
-                LastKey = idvs1.entrykey
-                If idvs1.entry.Abbreviation = LastAbb Then
+            listEntry = CType(ItemList(m), xTerminology.AbbreviationListEntry)
+            If listEntry.entrykey <> LastKey Then
+                LastKey = listEntry.entrykey
+                If listEntry.entry.Abbreviation = LastAbb Then
                     g = g + 1
                 Else
                     ' Closes the previous group by writing g into its first entry, which sits at
                     ' position EntryIndex in ResultList.
                     If ResultList.Count > 0 Then
-                        idvs2 = CType(ResultList(EntryIndex), xTerminology.AbbreviationListEntry)
-                        idvs2.total = g
+                        groupFirst = CType(ResultList(EntryIndex), xTerminology.AbbreviationListEntry)
+                        groupFirst.total = g
                         ResultList.RemoveAt(EntryIndex)
-                        ResultList.Insert(EntryIndex, idvs2)
+                        ResultList.Insert(EntryIndex, groupFirst)
                     End If
                     g = 1
-                    LastAbb = idvs1.entry.Abbreviation
+                    LastAbb = listEntry.entry.Abbreviation
                 End If
-                idvs1.seq = g
-                ResultList.Add(idvs1)
+                listEntry.seq = g
+                ResultList.Add(listEntry)
                 If g = 1 Then
-                    ' backup counts the items added so far, so it is this entry's position in
+                    ' nAdded counts the items added so far, so it is this entry's position in
                     ' ResultList.
-                    EntryIndex = backup
+                    EntryIndex = nAdded
                 End If
-                backup = backup + 1
+                nAdded = nAdded + 1
             End If
         Next
         ' Closes the last group, which no following abbreviation has closed.
         If ResultList.Count > 0 Then
-            idvs2 = CType(ResultList(EntryIndex), xTerminology.AbbreviationListEntry)
-            idvs2.total = g
+            groupFirst = CType(ResultList(EntryIndex), xTerminology.AbbreviationListEntry)
+            groupFirst.total = g
             ResultList.RemoveAt(EntryIndex)
-            ResultList.Insert(EntryIndex, idvs2)
+            ResultList.Insert(EntryIndex, groupFirst)
         End If
         Return ResultList
     End Function
@@ -1158,7 +1158,7 @@ Public Class TobController
         Dim m As Integer
         Dim n As Integer
         Dim k As Integer
-        Dim num As Integer
+        Dim matchLen As Integer
         Dim pos As Integer
         Dim tgt As Integer
         Dim fromWD As Integer
@@ -1204,15 +1204,15 @@ Public Class TobController
                         If TCT_Transparent(m) = False OrElse sFlectionSource() = False Then
                             Call TCT_TOB(m).gSeek(word, src, optcr)
                         Else
-                            Dim n2 As Integer
+                            Dim wordIdx As Integer
                             '----変形を転送する
                             '----変形規約中、頭位置に改行があった場合、対象外とされるのを防止するため訳語集の全ての語を渡す
-                            For n2 = 0 To WordList.Length - 1
-                                ' n2 ends at the first word at or after StartPos, or at
+                            For wordIdx = 0 To WordList.Length - 1
+                                ' wordIdx ends at the first word at or after StartPos, or at
                                 ' WordList.Length when there is none.
-                                If WordList(n2).WordPos >= src.StartPos Then Exit For
+                                If WordList(wordIdx).WordPos >= src.StartPos Then Exit For
                             Next
-                            Call TCT_TOB(m).gSeekTransparent(src, WordList, n2, optcr)
+                            Call TCT_TOB(m).gSeekTransparent(src, WordList, wordIdx, optcr)
                         End If
                         ' Rewinds the hit list so that the EOE loop below reads every hit of this
                         ' glossary.
@@ -1224,7 +1224,7 @@ Public Class TobController
                 '-----プライオリティ決定子の初期設定
                 tgt = -1
                 m = 0
-                num = 0
+                matchLen = 0
                 oldmaxl = ""
                 maxl = ""
                 '-----優先プライオリティの選定
@@ -1243,9 +1243,9 @@ Public Class TobController
                             If m > 0 Then
                                 ' The comparison is strict, so on equal lengths the lower slot
                                 ' wins.
-                                If m > num Then
+                                If m > matchLen Then
                                     tgt = k
-                                    num = m
+                                    matchLen = m
                                     oldmaxl = maxl
                                 End If
                             End If
@@ -1256,10 +1256,10 @@ Public Class TobController
                 '-----Seek対象が存在する場合、ポインタを文末に進め
                 '     各TOBのエントリーの中で原文の一番頭と一致するものを一時的に副作用ファイルに保存
                 If tgt <> -1 Then
-                    ' num is reused here for the characters the winning match extends past the
+                    ' matchLen is reused here for the characters the winning match extends past the
                     ' word just read. For example, a word length of 4 and an Elength of 9 advance
                     ' the source by 5.
-                    num = TCT_TOB(tgt).Elength - length
+                    matchLen = TCT_TOB(tgt).Elength - length
                     ' Word count of the winning key; "data base" gives 2.
                     fromWD = oldmaxl.Split(" ").Length
                     ' EntrySelect 1 collects hits from every glossary; any other value collects
@@ -1309,7 +1309,7 @@ Public Class TobController
                     Next m
 
                     '-----残っていたら余分文字列をソースの先頭から削除!!
-                    If num > 0 Then src.gAdvance(num)
+                    If matchLen > 0 Then src.gAdvance(matchLen)
 
                 End If  '---Not(Tgt = -1)
             End If '---Word <> "" )
@@ -1564,7 +1564,7 @@ Public Class TobController
         Static Px_M() As Integer      '--作業用TWH番号保存テーブル
         Static ptrK_M As Integer      '--作業用テーブルの件数
         Static ptrMrg As Integer      '--マージテーブルのポインタ
-        Dim flg As Boolean = False
+        Dim merged As Boolean = False
 
         '----指定された原語が現在のテーブルの項目とは異なる場合
         If entry Is Nothing OrElse entry.Eword <> CurWord Then
@@ -1594,11 +1594,11 @@ Public Class TobController
                     Buf_M(n) = cMerge(Buf_M(n), entry)
                     ' A number of -9 marks an entry that absorbed at least one other entry.
                     Px_M(n) = -9        '-- -9 はマージ実績
-                    flg = True
+                    merged = True
                 End If
             Next
         End If
-        If flg = False Then
+        If merged = False Then
             '----配列の拡張
             ReDim Preserve Buf_M(ptrK_M)
             ReDim Preserve Px_M(ptrK_M)
@@ -1758,9 +1758,9 @@ Public Class TobController
     End Function
 
     Private Function sSaveEntryForList(ByVal EntryNo As Integer) As Integer
-        Dim num As Integer
+        Dim count As Integer
         Do While TCT_TOB(EntryNo).EOE <> -1
-            num = num + 1
+            count = count + 1
             Dim entryA As xTerminology.TerminologyItem_A = TCT_TOB(EntryNo).SeekedEntry
             Dim idx As Integer = TCT_TOB(EntryNo).SeekedEntryIndex
             If TCT_TOB(EntryNo).PermitExtract Then
@@ -1772,7 +1772,7 @@ Public Class TobController
             TCT_TOB(EntryNo).gMoveNext(1)
         Loop
 
-        sSaveEntryForList = num
+        sSaveEntryForList = count
     End Function
 
     ''' <summary>
