@@ -1503,7 +1503,7 @@ Public Class TobController
         Next
     End Sub
 
-    Private Sub sDeleteTwctEntry(ByVal ent As Integer)
+    Private Sub sDeleteTctEntry(ByVal ent As Integer)
         Dim n As Integer
         For n = ent + 1 To NumTOB - 1
             TCT_TOB(n - 1) = TCT_TOB(n)
