@@ -367,15 +367,15 @@ Public Class TermListManager
         Dim vol As Integer = cstPageVol
 
         Select Case etype
-            Case 2  ' Large DEC
+            Case ScrollEventType.LargeDecrement
                 BufferPointer -= uiScrollBar.LargeChange
-            Case 0 ' Small DEC
+            Case ScrollEventType.SmallDecrement
                 BufferPointer -= uiScrollBar.SmallChange
-            Case 3 ' Large INC
+            Case ScrollEventType.LargeIncrement
                 BufferPointer += uiScrollBar.LargeChange
-            Case 1 ' Small INC
+            Case ScrollEventType.SmallIncrement
                 BufferPointer += uiScrollBar.SmallChange
-            Case 5
+            Case ScrollEventType.ThumbTrack
                 ' Dragging moves the pointer one entry per event in the drag direction,
                 ' whatever the distance.
                 If newv > oldv Then
@@ -384,11 +384,11 @@ Public Class TermListManager
                     BufferPointer -= 1
                 Else
                 End If
-            Case 6 ' EndScroll
+            Case ScrollEventType.First
                 Exit Sub
-            Case 7 ' ThumbPosition
+            Case ScrollEventType.Last
                 Exit Sub
-            Case 8 ' ThumbTrack
+            Case ScrollEventType.EndScroll
                 Exit Sub
 
         End Select
