@@ -510,7 +510,7 @@ Public Class TermListManager
         Dim sPage() As Integer
         Dim nLine As Integer
 
-        Dim DoLoad As Boolean
+        Dim LastPage As Boolean
 
         'Detect Begining and End point,
 
@@ -521,7 +521,7 @@ Public Class TermListManager
             If RangeHigh + DispVol >= nEntries Then
 
                 DispVol = DispVol - (RangeHigh + DispVol - nEntries)
-                DoLoad = True
+                LastPage = True
 
             End If
 
@@ -561,7 +561,7 @@ Public Class TermListManager
         Next nLine
 
 
-        If DoLoad Then
+        If LastPage Then
 
             EndOfList = True
             EditedElem &= cstEOL
@@ -1060,7 +1060,7 @@ Public Class AbbrevManager
         Dim AbbrList As New ArrayList
         Dim ListBuf As String = ""
         Dim sbuf As String = ""
-        Dim FontSize As Integer
+        Dim RedLength As Integer
         Dim i As Integer
 
         AbbrList.Clear()
@@ -1095,20 +1095,19 @@ Public Class AbbrevManager
 
         With MyForm.AbrvResult
 
-            ' An empty capital lists abbreviations starting with symbols or digits. FontSize
-            ' is a character count here: the first 6 characters, including the leading
-            ' carriage return, are colored red.
+            ' An empty capital lists abbreviations starting with symbols or digits. The first
+            ' RedLength = 6 characters, including the leading line feed, are colored red.
             If capital = "" Then
                 sbuf = vbLf & "記号・数字で始まる略語　総数：　" & AbbrList.Count
-                FontSize = 6
+                RedLength = 6
 
                 .Text = sbuf
                 .SelectionStart = 0
-                .SelectionLength = FontSize
+                .SelectionLength = RedLength
                 .SelectionColor = Color.Red
 
-                .SelectionStart = FontSize
-                .SelectionLength = sbuf.Length - FontSize
+                .SelectionStart = RedLength
+                .SelectionLength = sbuf.Length - RedLength
                 .SelectionColor = Color.Black
 
                 .SelectionStart = 0
@@ -1118,16 +1117,16 @@ Public Class AbbrevManager
             Else
                 sbuf = capital & " で始まる略語　総数：　" & AbbrList.Count
                 ' Only the letter itself is colored red and enlarged.
-                FontSize = 1
+                RedLength = 1
 
                 .Text = sbuf
                 .SelectionStart = 0
-                .SelectionLength = FontSize
+                .SelectionLength = RedLength
                 .SelectionColor = Color.Red
                 .SelectionFont = New Font("Comic Sans MS", 20)
 
-                .SelectionStart = FontSize
-                .SelectionLength = sbuf.Length - FontSize
+                .SelectionStart = RedLength
+                .SelectionLength = sbuf.Length - RedLength
                 .SelectionFont = New Font("ＭＳ ゴシック", 9)
                 .SelectionColor = Color.Black
 
