@@ -669,7 +669,6 @@ Public Class TermListManager
     Private Function sEditListEntry(ByVal MyEntry As TerminologyItem_A, ByVal ord As Integer) As String
 
         Dim AbbrevString As String = ""
-        Dim Entry As String
         Dim sTmp As String
         Dim DocStyleOutput As Boolean
 
@@ -680,8 +679,7 @@ Public Class TermListManager
 
         If MyEntry Is Nothing Then
 
-            Entry = ""
-            Return Entry
+            Return ""
 
         End If
 
@@ -790,9 +788,7 @@ Public Class TermListManager
         End If
 
 
-        Entry = MyEntry.Eword & AbbrevString & "  " & RemarkString.ToString & vbCr
-
-        Return Entry
+        Return MyEntry.Eword & AbbrevString & "  " & RemarkString.ToString & vbCr
 
 
     End Function
