@@ -151,7 +151,7 @@ Friend Class ProjectManager
         '   更新されたプロジェクトを保存する
         Dim fileno As Integer
         Dim curPath As String
-        Dim path As String, sSline As String
+        Dim sSline As String
         Dim sOpen As String, sTransparent As String, sFlection As String
         Dim ArrLine As String()
         Dim purePath As String
@@ -243,7 +243,6 @@ Err_Handler:
     ''' saving and when the dialog is cancelled.
     ''' </summary>
     Public Function gSaveAS() As Integer
-        Dim fileno As Integer
         Dim path As String, sSline As String, i As Integer
         Dim sOpen As String, sTransparent As String, sFlection As String
         Dim ArrLine As String()
@@ -457,7 +456,6 @@ Err_Handler:
         Dim id As Integer = TermViewMainModule.clsTobController.nTOB + 1
         Dim fpath As String
         Dim fname As String
-        Dim errMsg As String
 
         '   訳語集メンバー追加
         fpath = xTerminology.xtCommonSubroutine.cExtractPath(fn)
@@ -526,8 +524,6 @@ Err_Handler:
     ''' declined, 0 otherwise, including when there are no members.
     ''' </summary>
     Public Function gReferTOB(ByVal r As Integer) As Integer
-        Dim rtn As Integer
-
         Dim fn As String
 
         If TermViewMainModule.clsTobController.nTOB = 0 Then Exit Function
