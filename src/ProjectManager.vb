@@ -231,7 +231,7 @@ Err_Handler:
         If Err.Number = 75 Then
             sSline = "無効なパス名であるためこのファイルはオープンできませんでした。"
         Else
-            sSline = "「TOBの作成」で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
+            sSline = "「TOBの作成」で予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
         End If
         MsgBox(sSline)
         If oldFile IsNot Nothing Then IO.File.WriteAllBytes(curPath, oldFile)
@@ -330,7 +330,7 @@ Err_Handler:
         ElseIf Err.Number = 75 Then
             sSline = "無効なパス名であるためこのファイルには書き込むことができません。"
         Else
-            sSline = "名前を付けて保存で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
+            sSline = "名前を付けて保存で予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
         End If
         MsgBox(sSline)
         Return -1
