@@ -618,7 +618,7 @@ Err_Handler:
         Dim MyForm As frmTobDetail
         Dim title As String
         Dim sSline As String
-        Dim tobversion As Integer
+        Dim sizeKB As Integer
         Dim buf As String = ""
 
         If TermViewMainModule.clsTobController.nTOB = 0 Then Exit Sub
@@ -655,8 +655,8 @@ Err_Handler:
         MyForm.CreationDate.Text = sSline
         ' Rounds bytes to kilobytes with a half-unit bias; for example 1,200 bytes gives (1,200 +
         ' 500) / 1000 = 1.7, shown as 2 KB.
-        tobversion = CInt((CDbl(TermViewMainModule.clsTobController.tobFileSize(r)) + 500) / 1000)
-        sSline = “●　ファイルサイズ　：　” & Format(tobversion, "###,###,##0") & " KB"
+        sizeKB = CInt((CDbl(TermViewMainModule.clsTobController.tobFileSize(r)) + 500) / 1000)
+        sSline = “●　ファイルサイズ　：　” & Format(sizeKB, "###,###,##0") & " KB"
         MyForm.FileSize.Text = sSline
         sSline = “●　ファイルの場所　：　” & TermViewMainModule.clsTobController.TobPath(r)
         MyForm.FilePath.Text = sSline
