@@ -140,9 +140,7 @@ Friend Class ProjectManager
             gNewProject()
         Else
             '   Open状態の都合上、プロジェクトファイルを再読込する
-            Dim projPath As String
-            projPath = TermViewMainModule.clsTobController.CurrentProjectPath & "\" & TermViewMainModule.clsTobController.CurrentProjectFile
-            TermViewMainModule.clsTobController.gOpenProject(projPath)
+            TermViewMainModule.clsTobController.gOpenProject(TermViewMainModule.clsTobController.CurrentProjectPath & "\" & TermViewMainModule.clsTobController.CurrentProjectFile)
             sDispItem()
         End If
         Changed = False
@@ -616,7 +614,6 @@ Err_Handler:
     Public Sub gDetail(ByVal r As Integer)
         ' This local form shadows the class field, so the project panel form is not touched.
         Dim MyForm As frmTobDetail
-        Dim title As String
         Dim sSline As String
         Dim sizeKB As Integer
         Dim buf As String = ""
@@ -629,8 +626,7 @@ Err_Handler:
 
         MyForm = New frmTobDetail()
 
-        title = "訳語集プロパティ" & "　　" & "【" & TermViewMainModule.clsTobController.tobFile(r) & "】"
-        MyForm.Text = title
+        MyForm.Text = "訳語集プロパティ" & "　　" & "【" & TermViewMainModule.clsTobController.tobFile(r) & "】"
         MyForm.GlossaryName.Text = TermViewMainModule.clsTobController.tobTitle(r)
         MyForm.OriginalDocument.Text = TermViewMainModule.clsTobController.tobOriginalDocument(r)
         MyForm.GlossaryComment.Text = TermViewMainModule.clsTobController.tobGlossaryComment(r)
