@@ -28,15 +28,15 @@ Partial Friend Class frmAboutMe
         Dim vVersion As String
         Dim vCopyRight As String
 
-        Dim XXxx As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
+        Dim thisAssembly As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
 
-        Me.ProgramName.Text = FileVersionInfo.GetVersionInfo(XXxx.Location).ProductName
-        vVersion = FileVersionInfo.GetVersionInfo(XXxx.Location).FileMajorPart & "." & FileVersionInfo.GetVersionInfo(XXxx.Location).FileMinorPart _
-                        & "." & FileVersionInfo.GetVersionInfo(XXxx.Location).FileBuildPart
+        Me.ProgramName.Text = FileVersionInfo.GetVersionInfo(thisAssembly.Location).ProductName
+        vVersion = FileVersionInfo.GetVersionInfo(thisAssembly.Location).FileMajorPart & "." & FileVersionInfo.GetVersionInfo(thisAssembly.Location).FileMinorPart _
+                        & "." & FileVersionInfo.GetVersionInfo(thisAssembly.Location).FileBuildPart
         Me.Version.Text = "Version " & vVersion
         RunTime.Text = "RunTime Library：　.NET Framework 4"
-        vCopyRight = FileVersionInfo.GetVersionInfo(XXxx.Location).LegalCopyright
-        XXxx = Nothing
+        vCopyRight = FileVersionInfo.GetVersionInfo(thisAssembly.Location).LegalCopyright
+        thisAssembly = Nothing
         Me.Copyright.Text = "Copyright(C) By " & vCopyRight
         Me.ProductLabel.Text = "翻訳の小道具 xTerminology シリーズ"
     End Sub
