@@ -140,9 +140,7 @@ Friend Class ProjectManager
             gNewProject()
         Else
             '   Open状態の都合上、プロジェクトファイルを再読込する
-            Dim projPath As String
-            projPath = TermViewMainModule.clsTobController.CurrentProjectPath & "\" & TermViewMainModule.clsTobController.CurrentProjectFile
-            TermViewMainModule.clsTobController.gOpenProject(projPath)
+            TermViewMainModule.clsTobController.gOpenProject(TermViewMainModule.clsTobController.CurrentProjectPath & "\" & TermViewMainModule.clsTobController.CurrentProjectFile)
             sDispItem()
         End If
         Changed = False
@@ -151,7 +149,7 @@ Friend Class ProjectManager
         '   更新されたプロジェクトを保存する
         Dim fileno As Integer
         Dim curPath As String
-        Dim path As String, sSline As String
+        Dim sSline As String
         Dim sOpen As String, sTransparent As String, sFlection As String
         Dim ArrLine As String()
         Dim purePath As String
@@ -231,7 +229,7 @@ Err_Handler:
         If Err.Number = 75 Then
             sSline = "無効なパス名であるためこのファイルはオープンできませんでした。"
         Else
-            sSline = "「TOBの作成」で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
+            sSline = "「TOBの作成」で予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
         End If
         MsgBox(sSline)
         If oldFile IsNot Nothing Then IO.File.WriteAllBytes(curPath, oldFile)
@@ -243,7 +241,6 @@ Err_Handler:
     ''' saving and when the dialog is cancelled.
     ''' </summary>
     Public Function gSaveAS() As Integer
-        Dim fileno As Integer
         Dim path As String, sSline As String, i As Integer
         Dim sOpen As String, sTransparent As String, sFlection As String
         Dim ArrLine As String()
@@ -331,7 +328,7 @@ Err_Handler:
         ElseIf Err.Number = 75 Then
             sSline = "無効なパス名であるためこのファイルには書き込むことができません。"
         Else
-            sSline = "名前を付けて保存で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
+            sSline = "名前を付けて保存で予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str$(Err.Number) & "   " & Err.Description
         End If
         MsgBox(sSline)
         Return -1
@@ -457,7 +454,6 @@ Err_Handler:
         Dim id As Integer = TermViewMainModule.clsTobController.nTOB + 1
         Dim fpath As String
         Dim fname As String
-        Dim errMsg As String
 
         '   訳語集メンバー追加
         fpath = xTerminology.xtCommonSubroutine.cExtractPath(fn)
@@ -526,8 +522,6 @@ Err_Handler:
     ''' declined, 0 otherwise, including when there are no members.
     ''' </summary>
     Public Function gReferTOB(ByVal r As Integer) As Integer
-        Dim rtn As Integer
-
         Dim fn As String
 
         If TermViewMainModule.clsTobController.nTOB = 0 Then Exit Function
@@ -620,9 +614,8 @@ Err_Handler:
     Public Sub gDetail(ByVal r As Integer)
         ' This local form shadows the class field, so the project panel form is not touched.
         Dim MyForm As frmTobDetail
-        Dim title As String
         Dim sSline As String
-        Dim tobversion As Integer
+        Dim sizeKB As Integer
         Dim buf As String = ""
 
         If TermViewMainModule.clsTobController.nTOB = 0 Then Exit Sub
@@ -633,8 +626,7 @@ Err_Handler:
 
         MyForm = New frmTobDetail()
 
-        title = "訳語集プロパティ" & "　　" & "【" & TermViewMainModule.clsTobController.tobFile(r) & "】"
-        MyForm.Text = title
+        MyForm.Text = "訳語集プロパティ" & "　　" & "【" & TermViewMainModule.clsTobController.tobFile(r) & "】"
         MyForm.GlossaryName.Text = TermViewMainModule.clsTobController.tobTitle(r)
         MyForm.OriginalDocument.Text = TermViewMainModule.clsTobController.tobOriginalDocument(r)
         MyForm.GlossaryComment.Text = TermViewMainModule.clsTobController.tobGlossaryComment(r)
@@ -659,8 +651,8 @@ Err_Handler:
         MyForm.CreationDate.Text = sSline
         ' Rounds bytes to kilobytes with a half-unit bias; for example 1,200 bytes gives (1,200 +
         ' 500) / 1000 = 1.7, shown as 2 KB.
-        tobversion = CInt((CDbl(TermViewMainModule.clsTobController.tobFileSize(r)) + 500) / 1000)
-        sSline = “●　ファイルサイズ　：　” & Format(tobversion, "###,###,##0") & " KB"
+        sizeKB = CInt((CDbl(TermViewMainModule.clsTobController.tobFileSize(r)) + 500) / 1000)
+        sSline = “●　ファイルサイズ　：　” & Format(sizeKB, "###,###,##0") & " KB"
         MyForm.FileSize.Text = sSline
         sSline = “●　ファイルの場所　：　” & TermViewMainModule.clsTobController.TobPath(r)
         MyForm.FilePath.Text = sSline
