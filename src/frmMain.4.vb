@@ -11,7 +11,7 @@ Partial Public Class frmMain
                 clsViewManager.gAccessInternetDirect(e.LinkText)
             End If
         Catch
-            MsgBox("TermList_LinkClicked で予期しないエラーが発生しました。。" & Chr(13) _
+            MsgBox("TermList_LinkClicked で予期しないエラーが発生しました。。" & vbCr _
                 & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -64,7 +64,7 @@ Partial Public Class frmMain
             ' on it.
             TermListWindow.Focus()
         Catch
-            MsgBox("「訳語一覧表のMouseWheel処理」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「訳語一覧表のMouseWheel処理」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -76,7 +76,7 @@ Partial Public Class frmMain
             ' well.
             clsAbbrevManager.gChangeList(AbbTobList.SelectedIndex)
         Catch
-            MsgBox("「略語一覧表対象リストの変更」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語一覧表対象リストの変更」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -89,7 +89,7 @@ Partial Public Class frmMain
             ' is read on every press, so toggling it takes effect at the next button.
             clsAbbrevManager.gList("A", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -98,7 +98,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("B", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -107,7 +107,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("C", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -116,7 +116,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("D", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -125,7 +125,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("E", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -134,7 +134,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("F", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -143,7 +143,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("G", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("H", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -161,7 +161,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("I", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -170,7 +170,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("J", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -179,7 +179,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("K", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -188,7 +188,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("L", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -197,7 +197,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("M", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -206,7 +206,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("N", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -215,7 +215,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("O", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                 & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -224,7 +224,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("P", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -233,7 +233,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("Q", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
 
@@ -243,7 +243,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("R", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -252,7 +252,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("S", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -261,7 +261,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("T", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -270,7 +270,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("U", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -279,7 +279,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("V", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -288,7 +288,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("W", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -297,7 +297,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("X", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -306,7 +306,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("Y", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -315,7 +315,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("Z", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -325,7 +325,7 @@ Partial Public Class frmMain
             ' This button passes an empty string instead of a letter.
             clsAbbrevManager.gList("", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -369,7 +369,7 @@ Partial Public Class frmMain
             ' form keeps running.
             clsViewManager.gSetOption()
         Catch
-            MsgBox("「オプションの表示/設定」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「オプションの表示/設定」で予期しないエラーが発生しました。" & vbCr _
                 & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -446,7 +446,7 @@ Partial Public Class frmMain
             RetKey2.Text = MyText
         Catch
             ' The menu caption starts the message, so the user can tell which lookup failed.
-            MsgBox(TagText & "で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
+            MsgBox(TagText & "で予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
 
@@ -471,7 +471,7 @@ Partial Public Class frmMain
             RetKey.Text = RTB.SelectedText
             RetKey2.Text = RTB.SelectedText
         Catch
-            MsgBox(mnu.Text & "で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox(mnu.Text & "で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
