@@ -38,25 +38,25 @@ Partial Public Class frmMain
     '訳語一覧表でマウスホイール回転が検出された場合の処理
     Private Sub TermListWindow_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TermListWindow.MouseWheel
         Try
-            Dim i As Integer
-            i = TermScroll.Value
+            Dim OldValue As Integer
+            OldValue = TermScroll.Value
             ' A positive Delta means the wheel turned away from the user, which moves the list one
             ' line back. Each wheel event moves exactly one line, whatever the size of Delta.
             If e.Delta > 0 Then
                 ' At Minimum, further upward turns are ignored. For example, Value 5 gives
                 ' gScrollList(0, 4, 5) and then Value 4.
-                If (i - 1) >= TermScroll.Minimum Then
+                If (OldValue - 1) >= TermScroll.Minimum Then
                     ' gScrollList receives the new position and the old one before Value changes,
                     ' so it can see where the list is coming from.
-                    clsTermListManager.gScrollList(0, i - 1, i)
+                    clsTermListManager.gScrollList(0, OldValue - 1, OldValue)
                     TermScroll.Value -= 1
                 End If
             Else
                 ' Setting Value from code can reach Maximum. Dragging the bar cannot reach it when
                 ' LargeChange is greater than 1, so the wheel can go one page further than the
                 ' thumb.
-                If (i + 1) <= TermScroll.Maximum Then
-                    clsTermListManager.gScrollList(1, i + 1, i)
+                If (OldValue + 1) <= TermScroll.Maximum Then
+                    clsTermListManager.gScrollList(1, OldValue + 1, OldValue)
                     TermScroll.Value += 1
                 End If
             End If
