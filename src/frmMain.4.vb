@@ -48,7 +48,7 @@ Partial Public Class frmMain
                 If (OldValue - 1) >= TermScroll.Minimum Then
                     ' gScrollList receives the new position and the old one before Value changes,
                     ' so it can see where the list is coming from.
-                    clsTermListManager.gScrollList(0, OldValue - 1, OldValue)
+                    clsTermListManager.gScrollList(ScrollEventType.SmallDecrement, OldValue - 1, OldValue)
                     TermScroll.Value -= 1
                 End If
             Else
@@ -56,7 +56,7 @@ Partial Public Class frmMain
                 ' LargeChange is greater than 1, so the wheel can go one page further than the
                 ' thumb.
                 If (OldValue + 1) <= TermScroll.Maximum Then
-                    clsTermListManager.gScrollList(1, OldValue + 1, OldValue)
+                    clsTermListManager.gScrollList(ScrollEventType.SmallIncrement, OldValue + 1, OldValue)
                     TermScroll.Value += 1
                 End If
             End If
