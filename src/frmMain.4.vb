@@ -331,16 +331,16 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub SampleList_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SampleList.MouseMove
-        Dim p As Point
-        Dim i As Integer
+        Dim IndexPoint As Point
+        Dim CharIndex As Integer
         ' The pointer cursor over example sentences is updated only while no panel is open.
         If clsProjectManager.PanelOpen = False Then
-            p.X = e.X
-            p.Y = e.Y
+            IndexPoint.X = e.X
+            IndexPoint.Y = e.Y
             ' The index is that of the character nearest the pointer, so positions past the end of
             ' the text still give a valid index.
-            i = SampleList.GetCharIndexFromPosition(p)
-            If clsViewManager.gLinkAuxiriary(i, False) = True Then
+            CharIndex = SampleList.GetCharIndexFromPosition(IndexPoint)
+            If clsViewManager.gLinkAuxiriary(CharIndex, False) = True Then
                 ' Cursor.Current lasts only until the next pointer message, so it is set again on
                 ' every move.
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Hand
