@@ -352,11 +352,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MenuShowHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuShowHelp.Click
-        Dim str As String
         ' The help file must sit in MyDirectory under this exact name. No check is made that it
         ' exists before ShowHelp.
-        str = clsViewManager.MyDirectory & "\TermViewHelp.chm"
-        System.Windows.Forms.Help.ShowHelp(Me, str)
+        System.Windows.Forms.Help.ShowHelp(Me, clsViewManager.MyDirectory & "\TermViewHelp.chm")
     End Sub
 
     Private Sub MenuUserGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuUserGroup.Click
