@@ -423,7 +423,7 @@ Partial Public Class frmMain
         Try
             ' The caret position is kept across the colour change, and focus goes back to the list
             ' after the button click.
-            Dim s As Integer = TermList.SelectionStart
+            Dim CaretPosition As Integer = TermList.SelectionStart
             ' Color equality compares colour identity, not only ARGB values. A colour built from
             ' numbers that matches red does not compare equal to Red, and it takes the final
             ' branch.
@@ -437,7 +437,7 @@ Partial Public Class frmMain
                 MarkColor1.ForeColor = System.Drawing.Color.Red
                 clsViewManager.gChangeListMarkColor(System.Drawing.Color.Red)
             End If
-            TermList.SelectionStart = s
+            TermList.SelectionStart = CaretPosition
             TermList.Focus()
         Catch
             MsgBox("「訳語検索表マークカラーの変更」で予期しないエラーが発生しました。" & vbCr & _
