@@ -65,8 +65,8 @@ Partial Public Class frmMain
     Private Sub MenuVerjon_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuVerjon.Click
         ' A new form is built on each click rather than using DefInstance, and ShowDialog blocks
         ' until it is closed.
-        Dim obj As New frmAboutMe
-        obj.ShowDialog()
+        Dim AboutForm As New frmAboutMe
+        AboutForm.ShowDialog()
 
     End Sub
 
