@@ -319,7 +319,7 @@ Partial Public Class frmMain
 
 #Region "訳語検索表メニューイベント"
 
-    Private Sub ToolStripSplitButton2_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListOrder.ButtonClick
+    Private Sub ListOrder_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListOrder.ButtonClick
         Try
             ' Toggles between "O" and "A". Any other stored text becomes "O".
             If ListOrder.Text = "O" Then
@@ -334,7 +334,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub ToolStripSplitButton3_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListItem.ButtonClick
+    Private Sub ListItem_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListItem.ButtonClick
         Try
             ' Toggles between "F" and "L". Any value other than "F" becomes "F".
             If ListItem.Text = "F" Then
@@ -370,7 +370,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub ToolStripSplitButton4_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CharSize.ButtonClick
+    Private Sub CharSize_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CharSize.ButtonClick
         Try
             ' Cycles 大 → 中 → 小 → 大. An unrecognised size becomes 大.
             If CharSize.Text = "大" Then
@@ -419,7 +419,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub ToolStripSplitButton5_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarkColor1.ButtonClick
+    Private Sub MarkColor1_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarkColor1.ButtonClick
         Try
             ' The caret position is kept across the colour change, and focus goes back to the list
             ' after the button click.
