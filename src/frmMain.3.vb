@@ -38,7 +38,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub ToolStripSplitButton6_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarkColor2.ButtonClick
+    Private Sub MarkColor2_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MarkColor2.ButtonClick
         Try
 
             ' Each click moves one step through Red → Green → Black → Red. Any colour outside this
