@@ -405,24 +405,24 @@ Partial Public Class frmMain
         ' Unless a drag is under way, any other move of the splitter snaps it back to the distance
         ' stored for the current layout. During a drag SplitterMoving is set, and the user's new
         ' position stays.
-        If MySwitch Or SplitterMoving Then
+        If RestoringSplitter Or SplitterMoving Then
             Exit Sub
         End If
-        ' Setting SplitterDistance raises SplitterMoved again, so MySwitch is set first; the
+        ' Setting SplitterDistance raises SplitterMoved again, so RestoringSplitter is set first; the
         ' nested call then exits at the check above instead of recursing.
-        MySwitch = True
+        RestoringSplitter = True
         MainSplitter.SplitterDistance = MainSplitterDistance(CurrentSplitterIndex)
-        MySwitch = False
+        RestoringSplitter = False
         Exit Sub
     End Sub
 
     Private Sub SubSplitter_SplitterMoved(ByVal sender As Object, ByVal e As System.Windows.Forms.SplitterEventArgs) Handles SubSplitter.SplitterMoved
-        If MySwitch Or SplitterMoving Then
+        If RestoringSplitter Or SplitterMoving Then
             Exit Sub
         End If
-        MySwitch = True
+        RestoringSplitter = True
         SubSplitter.SplitterDistance = SubSplitterDistance(CurrentSplitterIndex)
-        MySwitch = False
+        RestoringSplitter = False
         Exit Sub
     End Sub
 

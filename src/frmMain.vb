@@ -33,7 +33,7 @@ Partial Public Class frmMain
     ''' </summary>
     Dim ShiftKeyPressed As Boolean          '移動キーの状態
     Dim SplitterMoving As Boolean
-    Dim MySwitch As Boolean
+    Dim RestoringSplitter As Boolean
     ''' <summary>
     ''' This defaults to FormWindowState.Normal, the zero value of the enumeration, until a state is
     ''' stored in it.
