@@ -11,7 +11,7 @@ Partial Public Class frmMain
                 clsViewManager.gAccessInternetDirect(e.LinkText)
             End If
         Catch
-            MsgBox("TermList_LinkClicked で予期しないエラーが発生しました。。" & Chr(13) _
+            MsgBox("TermList_LinkClicked で予期しないエラーが発生しました。。" & vbCr _
                 & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -38,25 +38,25 @@ Partial Public Class frmMain
     '訳語一覧表でマウスホイール回転が検出された場合の処理
     Private Sub TermListWindow_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TermListWindow.MouseWheel
         Try
-            Dim i As Integer
-            i = TermScroll.Value
+            Dim OldValue As Integer
+            OldValue = TermScroll.Value
             ' A positive Delta means the wheel turned away from the user, which moves the list one
             ' line back. Each wheel event moves exactly one line, whatever the size of Delta.
             If e.Delta > 0 Then
                 ' At Minimum, further upward turns are ignored. For example, Value 5 gives
                 ' gScrollList(0, 4, 5) and then Value 4.
-                If (i - 1) >= TermScroll.Minimum Then
+                If (OldValue - 1) >= TermScroll.Minimum Then
                     ' gScrollList receives the new position and the old one before Value changes,
                     ' so it can see where the list is coming from.
-                    clsTermListManager.gScrollList(0, i - 1, i)
+                    clsTermListManager.gScrollList(ScrollEventType.SmallDecrement, OldValue - 1, OldValue)
                     TermScroll.Value -= 1
                 End If
             Else
                 ' Setting Value from code can reach Maximum. Dragging the bar cannot reach it when
                 ' LargeChange is greater than 1, so the wheel can go one page further than the
                 ' thumb.
-                If (i + 1) <= TermScroll.Maximum Then
-                    clsTermListManager.gScrollList(1, i + 1, i)
+                If (OldValue + 1) <= TermScroll.Maximum Then
+                    clsTermListManager.gScrollList(ScrollEventType.SmallIncrement, OldValue + 1, OldValue)
                     TermScroll.Value += 1
                 End If
             End If
@@ -64,7 +64,7 @@ Partial Public Class frmMain
             ' on it.
             TermListWindow.Focus()
         Catch
-            MsgBox("「訳語一覧表のMouseWheel処理」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「訳語一覧表のMouseWheel処理」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -76,7 +76,7 @@ Partial Public Class frmMain
             ' well.
             clsAbbrevManager.gChangeList(AbbTobList.SelectedIndex)
         Catch
-            MsgBox("「略語一覧表対象リストの変更」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語一覧表対象リストの変更」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -89,7 +89,7 @@ Partial Public Class frmMain
             ' is read on every press, so toggling it takes effect at the next button.
             clsAbbrevManager.gList("A", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -98,7 +98,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("B", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -107,7 +107,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("C", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -116,7 +116,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("D", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -125,7 +125,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("E", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -134,7 +134,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("F", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -143,7 +143,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("G", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("H", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -161,7 +161,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("I", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -170,7 +170,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("J", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -179,7 +179,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("K", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -188,7 +188,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("L", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -197,7 +197,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("M", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -206,7 +206,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("N", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -215,7 +215,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("O", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                 & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -224,7 +224,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("P", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -233,7 +233,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("Q", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
 
@@ -243,7 +243,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("R", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -252,7 +252,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("S", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -261,7 +261,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("T", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -270,7 +270,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("U", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -279,7 +279,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("V", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -288,7 +288,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("W", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -297,7 +297,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("X", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -306,7 +306,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("Y", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -315,7 +315,7 @@ Partial Public Class frmMain
         Try
             clsAbbrevManager.gList("Z", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -325,22 +325,22 @@ Partial Public Class frmMain
             ' This button passes an empty string instead of a letter.
             clsAbbrevManager.gList("", AbbSelectedTob.Checked)
         Catch
-            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「略語先頭文字入力」で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
 
     Private Sub SampleList_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SampleList.MouseMove
-        Dim p As Point
-        Dim i As Integer
+        Dim IndexPoint As Point
+        Dim CharIndex As Integer
         ' The pointer cursor over example sentences is updated only while no panel is open.
         If clsProjectManager.PanelOpen = False Then
-            p.X = e.X
-            p.Y = e.Y
+            IndexPoint.X = e.X
+            IndexPoint.Y = e.Y
             ' The index is that of the character nearest the pointer, so positions past the end of
             ' the text still give a valid index.
-            i = SampleList.GetCharIndexFromPosition(p)
-            If clsViewManager.gLinkAuxiriary(i, False) = True Then
+            CharIndex = SampleList.GetCharIndexFromPosition(IndexPoint)
+            If clsViewManager.gLinkAuxiriary(CharIndex, False) = True Then
                 ' Cursor.Current lasts only until the next pointer message, so it is set again on
                 ' every move.
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Hand
@@ -352,11 +352,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MenuShowHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuShowHelp.Click
-        Dim str As String
         ' The help file must sit in MyDirectory under this exact name. No check is made that it
         ' exists before ShowHelp.
-        str = clsViewManager.MyDirectory & "\TermViewHelp.chm"
-        System.Windows.Forms.Help.ShowHelp(Me, str)
+        System.Windows.Forms.Help.ShowHelp(Me, clsViewManager.MyDirectory & "\TermViewHelp.chm")
     End Sub
 
     Private Sub MenuUserGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuUserGroup.Click
@@ -369,7 +367,7 @@ Partial Public Class frmMain
             ' form keeps running.
             clsViewManager.gSetOption()
         Catch
-            MsgBox("「オプションの表示/設定」で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox("「オプションの表示/設定」で予期しないエラーが発生しました。" & vbCr _
                 & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
@@ -446,7 +444,7 @@ Partial Public Class frmMain
             RetKey2.Text = MyText
         Catch
             ' The menu caption starts the message, so the user can tell which lookup failed.
-            MsgBox(TagText & "で予期しないエラーが発生しました。" & Chr(13) & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
+            MsgBox(TagText & "で予期しないエラーが発生しました。" & vbCr & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
 
@@ -471,7 +469,7 @@ Partial Public Class frmMain
             RetKey.Text = RTB.SelectedText
             RetKey2.Text = RTB.SelectedText
         Catch
-            MsgBox(mnu.Text & "で予期しないエラーが発生しました。" & Chr(13) _
+            MsgBox(mnu.Text & "で予期しないエラーが発生しました。" & vbCr _
                     & "エラー番号：" & Str(Err.Number) & "   " & Err.Description)
         End Try
     End Sub
