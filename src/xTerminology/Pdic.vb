@@ -2,15 +2,15 @@ Namespace Global.xTerminology
     ''' <summary>
     ''' PDIC one-line text (WarehouseKeeper fmt 8): one entry a line, "Eword /// Jword", followed
     ''' by the parts the three flags select, each as " \ 【label】value" (empty ones left out):
-    ''' b1 the part of speech (【品詞】, its Japanese name), b2 the example (【用例】), b3 the
-    ''' class (【分類】). Both callers pass all three True. On reading, a part not selected or
+    ''' withPart the part of speech (【品詞】, its Japanese name), withExample the example (【用例】),
+    ''' withClass the class (【分類】). Both callers pass all three True. On reading, a part not selected or
     ''' not labelled stays in Jword; lines without " /// " are passed over.
     ''' </summary>
     Public Class Pdic
 
         ''' <summary>Adds the file's entries to the warehouse and returns their number.</summary>
         Public Function gReadFile(ByVal warehouse As Global.TermView.WarehouseKeeper, ByVal fname As String, ByVal progressBar As ToolStripProgressBar, _
-                                  ByVal b1 As Boolean, ByVal b2 As Boolean, ByVal b3 As Boolean) As Integer
+                                  ByVal withPart As Boolean, ByVal withExample As Boolean, ByVal withClass As Boolean) As Integer
             Dim lines As String() = System.IO.File.ReadAllLines(fname, System.Text.Encoding.Default)
             Dim n As Integer
             progressBar.Minimum = 0 : progressBar.Value = 0 : progressBar.Maximum = lines.Length : progressBar.Visible = True
@@ -21,11 +21,11 @@ Namespace Global.xTerminology
                 Dim parts As String() = Split(line.Substring(i + 5), " \ ")
                 Dim ent As New TerminologyItem_A With {.Eword = line.Substring(0, i), .Jword = parts(0)}
                 For Each p As String In parts.Skip(1)
-                    If b1 AndAlso p.StartsWith("【品詞】") Then
+                    If withPart AndAlso p.StartsWith("【品詞】") Then
                         ent.part = cTransPartJE(p.Substring(4))
-                    ElseIf b2 AndAlso p.StartsWith("【用例】") Then
+                    ElseIf withExample AndAlso p.StartsWith("【用例】") Then
                         ent.Example = p.Substring(4)
-                    ElseIf b3 AndAlso p.StartsWith("【分類】") Then
+                    ElseIf withClass AndAlso p.StartsWith("【分類】") Then
                         ent.TermClass = p.Substring(4)
                     Else
                         ent.Jword &= " \ " & p
@@ -40,14 +40,14 @@ Namespace Global.xTerminology
         End Function
 
         Public Sub gWriteFile(ByVal items As ArrayList, ByVal fname As String, ByVal progressBar As ToolStripProgressBar, _
-                              ByVal b1 As Boolean, ByVal b2 As Boolean, ByVal b3 As Boolean)
+                              ByVal withPart As Boolean, ByVal withExample As Boolean, ByVal withClass As Boolean)
             Dim lines As New List(Of String)
             progressBar.Minimum = 0 : progressBar.Value = 0 : progressBar.Maximum = items.Count : progressBar.Visible = True
             For Each e As TerminologyItem_A In items
                 Dim s As String = e.Eword & " /// " & e.Jword
-                If b1 AndAlso e.part <> "" Then s &= " \ 【品詞】" & cTransPartEJ(e.part)
-                If b2 AndAlso e.Example <> "" Then s &= " \ 【用例】" & e.Example
-                If b3 AndAlso e.TermClass <> "" Then s &= " \ 【分類】" & e.TermClass
+                If withPart AndAlso e.part <> "" Then s &= " \ 【品詞】" & cTransPartEJ(e.part)
+                If withExample AndAlso e.Example <> "" Then s &= " \ 【用例】" & e.Example
+                If withClass AndAlso e.TermClass <> "" Then s &= " \ 【分類】" & e.TermClass
                 lines.Add(s)
                 progressBar.Value += 1
             Next
