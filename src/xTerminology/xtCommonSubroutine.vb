@@ -195,11 +195,11 @@ Namespace Global.xTerminology
 
         ''' <summary>
         ''' Cuts the inflection ending (-s, -es, -ies, -ed, -ied, -ing, and a doubled last
-        ''' consonant) off str when wo is set, so a search from it starts at or before the base
+        ''' consonant) off str when cutEnding is set, so a search from it starts at or before the base
         ''' form; endstr gets the same key. Returns its length.
         ''' </summary>
-        Public Function cTail(ByRef str As String, ByRef endstr As String, ByVal wo As Boolean) As Integer
-            If wo Then
+        Public Function cTail(ByRef str As String, ByRef endstr As String, ByVal cutEnding As Boolean) As Integer
+            If cutEnding Then
                 For Each t As String In New String() {"ies", "ied", "ing", "es", "ed", "s"}
                     If str.Length > t.Length + 1 AndAlso str.EndsWith(t, StringComparison.OrdinalIgnoreCase) Then
                         str = str.Substring(0, str.Length - t.Length)
