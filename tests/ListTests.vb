@@ -48,7 +48,7 @@ Public Class ListTests
 
     ''' <summary>The entry the list window's caret (its top line) is on.</summary>
     Private Shared Function AtCaret(ByVal form As frmMain) As String
-        Return form.TermListWindow.Text.Substring(form.TermListWindow.SelectionStart).Split(ChrW(10))(0)
+        Return form.TermListWindow.Text.Substring(form.TermListWindow.SelectionStart).Split(ControlChars.Lf)(0)
     End Function
 
     Public Shared Sub ItemSearch(ByVal form As frmMain)
@@ -93,7 +93,7 @@ Public Class ListTests
             Assert.True("検索数：　" & q(3) = form.StatusLabel.Text.Trim(), String.Join(" ", q) & " gave " & form.StatusLabel.Text)
         Next
         ' A bad pattern finds nothing and shows no error.
-        Assert.Equal("** End of List **", form.TermListWindow.Text.TrimEnd(ChrW(10)))
+        Assert.Equal("** End of List **", form.TermListWindow.Text.TrimEnd(ControlChars.Lf))
         Assert.Empty(Dialogs.Messages)
 
         form.RetrieveItem.Text = "原語" : form.RetrieveMethod.Text = "部分一致" : form.KeyEntry.Text = "a"

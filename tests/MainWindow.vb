@@ -28,7 +28,7 @@ Public Module MainWindow
             Dim errors As Threading.Tasks.Task(Of String) = child.StandardError.ReadToEndAsync()
             Dim output As String = child.StandardOutput.ReadToEnd() & errors.Result
             child.WaitForExit()
-            For Each line As String In output.Split(ChrW(10))
+            For Each line As String In output.Split(ControlChars.Lf)
                 For Each job As String In jobs
                     If line.StartsWith("PASS " & job) OrElse line.StartsWith("FAIL " & job & ":") Then results(job) = line
                 Next
