@@ -276,7 +276,7 @@ L0:
                 PATH = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\xTerminology" & "\TermViewData\"
                 oldproject(0) = PATH & "BaseProject.prj"
             Else
-                ' The savedList list is comma-separated. ReDim Preserve fixes it at ten slots:
+                ' The saved list is comma-separated. ReDim Preserve fixes it at ten slots:
                 ' "a.prj,b.prj" gives two names and eight Nothing slots, and names beyond ten are
                 ' cut off.
                 oldproject = savedList.Split(","c)
