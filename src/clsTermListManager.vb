@@ -674,7 +674,7 @@ Public Class TermListManager
 
         Dim Level As String
         Dim RemarkString As New System.Text.StringBuilder(400)
-        Static LV As New Dalletia
+        Static LV As New Logovista
         Dim Indent As String = New String(" "c, 6)
 
         If MyEntry Is Nothing Then
@@ -820,7 +820,7 @@ Public Class AbbrevManager
     Private uiTOBlist As ListBox
     Private uiCapitalA As Button
 
-    Private LV As New Dalletia
+    Private LV As New Logovista
 
 
 #Region " Variable Check "

@@ -35,8 +35,4 @@ Namespace Global.xTerminology
             Return entrykey
         End Function
     End Class
-
-    ''' <summary>Created by the term list managers, which call nothing on it.</summary>
-    Public Class Dalletia
-    End Class
 End Namespace
